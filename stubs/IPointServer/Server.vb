@@ -114,7 +114,7 @@ Namespace ValneRio.iPoint
                 For Each n As Object In s.Pushes.GetConsumingEnumerable()
                     Deliver(s.Callback, n)
                 Next
-            Catch ex As Exception
+            Catch ex As Exception When Not TypeOf ex Is ThreadAbortException
                 Console.WriteLine("Dropped client " & id.ToString & ": " & ex.Message)
                 Drop(id)
             End Try
