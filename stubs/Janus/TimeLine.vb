@@ -2,7 +2,6 @@
 ' Bound to a DataTable, it draws one bar per row from its start to its end time on a time scale,
 ' in lanes grouped by one field, and keeps its Items in step with the rows.
 
-Imports System.Drawing.Drawing2D
 Imports System.Globalization
 
 Namespace Janus.Windows.TimeLine
@@ -294,7 +293,7 @@ Namespace Janus.Windows.TimeLine
             End Get
         End Property
 
-        Public ReadOnly Property StartTime As Date
+        Friend ReadOnly Property StartTime As Date
             Get
                 Return _owner.DateOf(Me, _owner.StartTimeMember)
             End Get
@@ -378,8 +377,6 @@ Namespace Janus.Windows.TimeLine
 
     ''' <summary>The selected items. Every change raises the time line's SelectedItemsChanged.</summary>
     Public Class SelectedItemCollection
-        Implements IEnumerable(Of TimeLineItem)
-
         Private ReadOnly _owner As TimeLine
         Private ReadOnly _list As New List(Of TimeLineItem)
 
@@ -419,14 +416,6 @@ Namespace Janus.Windows.TimeLine
 
         Friend Function Contains(item As TimeLineItem) As Boolean
             Return _list.Contains(item)
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator(Of TimeLineItem) Implements IEnumerable(Of TimeLineItem).GetEnumerator
-            Return CType(_list.ToArray(), IEnumerable(Of TimeLineItem)).GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
         End Function
     End Class
 

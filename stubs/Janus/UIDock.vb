@@ -124,8 +124,8 @@ Namespace Janus.Windows.UI.Dock
     End Class
 
     ''' <summary>
-    ''' Docks its panels in the container control: each panel whose Id has dock information takes
-    ''' that dock style and size when the panel information ends.
+    ''' Docks its panels: each panel whose Id has dock information takes that dock style and size
+    ''' when the panel information ends. The form adds the panels to its controls itself.
     ''' </summary>
     Public Class UIPanelManager
         Inherits Component
@@ -175,7 +175,6 @@ Namespace Janus.Windows.UI.Dock
                 panel.Size = info.Size
                 panel.Dock = If(info.Style = PanelDockStyle.Fill, DockStyle.Fill, DockStyle.Left)
                 panel.Visible = info.Visible
-                If ContainerControl IsNot Nothing AndAlso panel.Parent Is Nothing Then ContainerControl.Controls.Add(panel)
             Next
         End Sub
 
