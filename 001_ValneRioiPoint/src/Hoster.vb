@@ -244,7 +244,7 @@ Public Class Hoster
         If Main IsNot Nothing AndAlso Main.tvPlayers IsNot Nothing Then
             ' The change is only forwarded when the tree yields a node for this DBID; otherwise it
             ' is dropped.
-            If Main.tvPlayers.Nodes(value.DBID) IsNot Nothing Then
+            If Main.tvPlayers.Nodes(CStr(value.DBID)) IsNot Nothing Then
                 Main.ChangePlayerThread(value)
             End If
         End If
@@ -252,7 +252,7 @@ Public Class Hoster
     Public Overrides Sub PlayerDeleted(value As IPoint.IServer.Player)
         If Main IsNot Nothing AndAlso Main.tvPlayers IsNot Nothing Then
             ' The deletion is only forwarded when the tree yields a node for this DBID.
-            If Main.tvPlayers.Nodes(value.DBID) IsNot Nothing Then
+            If Main.tvPlayers.Nodes(CStr(value.DBID)) IsNot Nothing Then
                 Main.DeletePlayerThread(value)
             End If
         End If
@@ -267,14 +267,14 @@ Public Class Hoster
     End Sub
     Public Overrides Sub GroupChanged(value As IPoint.IServer.Group)
         If Main IsNot Nothing AndAlso Main.tvPlayers IsNot Nothing Then
-            If Main.tvPlayers.Nodes(value.DBID) IsNot Nothing Then
+            If Main.tvPlayers.Nodes(CStr(value.DBID)) IsNot Nothing Then
                 Main.ChangeGroupThread(value)
             End If
         End If
     End Sub
     Public Overrides Sub GroupDeleted(value As IPoint.IServer.Group)
         If Main IsNot Nothing AndAlso Main.tvPlayers IsNot Nothing Then
-            If Main.tvPlayers.Nodes(value.DBID) IsNot Nothing Then
+            If Main.tvPlayers.Nodes(CStr(value.DBID)) IsNot Nothing Then
                 Main.DeleteGroupThread(value)
             End If
         End If
@@ -291,9 +291,9 @@ Public Class Hoster
             ' Type 1 playlists live under the second root node and type 2 under the first. Any
             ' other type leaves tn as Nothing.
             If value.Type = 1 Then
-                tn = Main.tvPlaylists.Nodes(1).Nodes(value.DBID)
+                tn = Main.tvPlaylists.Nodes(1).Nodes(CStr(value.DBID))
             ElseIf value.Type = 2 Then
-                tn = Main.tvPlaylists.Nodes(0).Nodes(value.DBID)
+                tn = Main.tvPlaylists.Nodes(0).Nodes(CStr(value.DBID))
             End If
             If Not Main.tvPlaylists.Nodes.Contains(tn) Then
                 Main.AddPlaylistThread(value)
@@ -304,9 +304,9 @@ Public Class Hoster
         If Main IsNot Nothing AndAlso Main.tvPlaylists IsNot Nothing Then
             Dim tn As TreeNode
             If value.Type = 1 Then
-                tn = Main.tvPlaylists.Nodes(1).Nodes(value.DBID)
+                tn = Main.tvPlaylists.Nodes(1).Nodes(CStr(value.DBID))
             ElseIf value.Type = 2 Then
-                tn = Main.tvPlaylists.Nodes(0).Nodes(value.DBID)
+                tn = Main.tvPlaylists.Nodes(0).Nodes(CStr(value.DBID))
             End If
             ' A playlist whose type is neither 1 nor 2, or whose node is not found, has its change
             ' dropped here.
@@ -319,9 +319,9 @@ Public Class Hoster
         If Main IsNot Nothing AndAlso Main.tvPlaylists IsNot Nothing Then
             Dim tn As TreeNode
             If value.Type = 1 Then
-                tn = Main.tvPlaylists.Nodes(1).Nodes(value.DBID)
+                tn = Main.tvPlaylists.Nodes(1).Nodes(CStr(value.DBID))
             ElseIf value.Type = 2 Then
-                tn = Main.tvPlaylists.Nodes(0).Nodes(value.DBID)
+                tn = Main.tvPlaylists.Nodes(0).Nodes(CStr(value.DBID))
             End If
             ' A playlist whose type is neither 1 nor 2, or whose node is not found, is not removed
             ' from the tree.
@@ -400,7 +400,7 @@ Public Class Hoster
 
                 If Main._playerThumbnails.Contains(value.DBID) Then
                     LogDebug("PlayerThumbnail x1 " & value.DBID)
-                    Main._playerThumbnails.Remove(value.DBID)
+                    Main._playerThumbnails.Remove(CStr(value.DBID))
                 End If
 
                 Dim ti As New clsThumbnailInfo
@@ -409,7 +409,7 @@ Public Class Hoster
                 LogDebug("PlayerThumbnail x2 " & value.DBID & " " & value.Name & " " & ti.LastUpdated.ToString)
                 If Main._playerThumbnails.Contains(value.DBID) Then
                     LogDebug("PlayerThumbnail x3 " & value.DBID)
-                    Main._playerThumbnails.Remove(value.DBID)
+                    Main._playerThumbnails.Remove(CStr(value.DBID))
                 End If
                 LogDebug("PlayerThumbnail x4 " & value.DBID)
                 ' Collection.Add throws when the key already exists, which is why any old entry
@@ -474,14 +474,14 @@ Public Class Hoster
     End Sub
     Public Overrides Sub TickerChanged(value As IPoint.IServer.Ticker)
         If Main IsNot Nothing AndAlso Main.tvTickers IsNot Nothing Then
-            If Main.tvTickers.Nodes(value.DBID) IsNot Nothing Then
+            If Main.tvTickers.Nodes(CStr(value.DBID)) IsNot Nothing Then
                 Main.ChangeTickerThread(value)
             End If
         End If
     End Sub
     Public Overrides Sub TickerDeleted(value As IPoint.IServer.Ticker)
         If Main IsNot Nothing AndAlso Main.tvTickers IsNot Nothing Then
-            If Main.tvTickers.Nodes(value.DBID) IsNot Nothing Then
+            If Main.tvTickers.Nodes(CStr(value.DBID)) IsNot Nothing Then
                 Main.DeleteTickerThread(value)
             End If
         End If
@@ -576,7 +576,7 @@ Public Class Hoster
             ' The entry is removed only when present, so a disconnect for an unknown id does
             ' nothing here.
             If Main._playerAliveTimestamps.Contains(id) Then
-                Main._playerAliveTimestamps.Remove(id)
+                Main._playerAliveTimestamps.Remove(CStr(id))
             End If
 
             If Main.FlowLayoutPanel1 IsNot Nothing Then

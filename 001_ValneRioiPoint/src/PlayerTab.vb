@@ -416,7 +416,7 @@ Err_Handler:
                 WritePlaylistInfo(3)
                 If ParentObject._playerThumbnails.Contains(_player.DBID) Then
                     LogDebug("_tmrInfo_Elapsed x1 " & _player.DBID)
-                    ParentObject._playerThumbnails.Remove(_player.DBID)
+                    ParentObject._playerThumbnails.Remove(CStr(_player.DBID))
 
                 End If
             End If

@@ -268,24 +268,15 @@ Partial Public Class frmMain
             Dim serverProv As Channels.BinaryServerFormatterSinkProvider
             Dim serverProv2 As Channels.BinaryClientFormatterSinkProvider
             Dim props As Collections.IDictionary
-            Dim props2 As Collections.IDictionary
 
             If Channels.ChannelServices.RegisteredChannels.Length = 0 Then
-                _channel = New Channels.Tcp.TcpChannel(0)
-
-                If ServerPublicMachineName <> "" Then
-                    props2 = New Hashtable
-                    props2.Add("port", ServerPortNumber)
-                    props2.Add("machineName", ServerPublicMachineName)
-                    _channel = New Channels.Tcp.TcpChannel(props2, Nothing, Nothing)
-                End If
-
                 serverProv = New Channels.BinaryServerFormatterSinkProvider
                 serverProv2 = New Channels.BinaryClientFormatterSinkProvider
                 props = New Hashtable
                 serverProv.TypeFilterLevel = Runtime.Serialization.Formatters.TypeFilterLevel.Full
                 props.Add("name", ccProgramName)
                 props.Add("port", 0)
+                If ServerPublicMachineName <> "" Then props.Add("machineName", ServerPublicMachineName)
                 _channel = New Channels.Tcp.TcpChannel(props, serverProv2, serverProv)
                 Channels.ChannelServices.RegisterChannel(_channel, False)
             End If

@@ -94,7 +94,7 @@ Partial Public Class frmMain
     ''' handler to it and detaches them from the old one; assigning Nothing detaches them all.
     ''' Events from a remote server can arrive on a Remoting thread rather than the UI thread.
     ''' </summary>
-    Private WithEvents _server As IServer
+    Friend WithEvents _server As IServer
     Private _serverproperties As ServerProperties
 
     'Collections of players, thumbnails, groups to which it belongs, ...
@@ -127,7 +127,7 @@ Partial Public Class frmMain
     ''' As a WithEvents field, this button's Handles-bound handlers follow whatever instance is
     ''' assigned here and are unhooked while it is Nothing.
     ''' </summary>
-    Private WithEvents QATBSave As Janus.Windows.Ribbon.ButtonCommand
+    Friend WithEvents QATBSave As Janus.Windows.Ribbon.ButtonCommand
 
 
 
