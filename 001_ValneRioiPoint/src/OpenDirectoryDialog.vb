@@ -1,16 +1,14 @@
 ''' <summary>
-''' Folder picker: ShowBrowser shows the dialog, Path holds the chosen folder.
+''' Folder picker: ShowBrowser lets the user choose a folder and, on OK, puts it in Path.
 ''' </summary>
 Public Class OpenDirectoryDialog
-
-    Public Path As String = ""
+    Public Path As String
 
     Public Function ShowBrowser() As DialogResult
-        Using dlg As New FolderBrowserDialog
-            dlg.SelectedPath = Path
-            ShowBrowser = dlg.ShowDialog()
-            If ShowBrowser = DialogResult.OK Then Path = dlg.SelectedPath
+        Using dialog As New FolderBrowserDialog
+            If Path IsNot Nothing Then dialog.SelectedPath = Path
+            ShowBrowser = dialog.ShowDialog()
+            If ShowBrowser = DialogResult.OK Then Path = dialog.SelectedPath
         End Using
     End Function
-
 End Class
