@@ -7,7 +7,7 @@ Imports System.Threading
 ''' Answers the dialogs that the program shows, as a user would.
 ''' </summary>
 Public Module Harness
-    Public Const Port As Integer = 18765
+    Public ReadOnly Port As Integer = CInt(If(Environment.GetEnvironmentVariable("IPOINT_TEST_PORT"), "18765"))
     Private _started As Boolean
 
     Public Function Connected(Optional active As Boolean = True) As frmMain
