@@ -1,5 +1,9 @@
 Imports System.IO
 
+''' <summary>
+''' Jobs 13-20: server and television options, mail alerts, licences, software distribution, usage,
+''' about and the main editor tabs, each from its ribbon command; then the rules they rest on.
+''' </summary>
 Public Class AdminTests
 
     <Fact>
@@ -70,35 +74,6 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub UsageShowsMergedRowsAndExportsThem()
-        Dim f As frmMain = Ready()
-        Dim file As String = Path.Combine(Path.GetTempPath(), "usage-p9.xml")
-        Try
-            AddPlayers(f, "P1")
-            Dim d As String = Today.ToString("yyyy-MM-dd")
-            ServerHost.Execute("usage P1 Morning|1|a.jpg|" & d & " 08:00|" & d & " 08:05")
-            ServerHost.Execute("usage P1 Morning|1|a.jpg|" & d & " 08:05|" & d & " 08:10")
-            Dim rows As DataRow() = Nothing
-            Answer(Of frmUsage)(Sub(u)
-                                    u.ButtonSelectAll.PerformClick()
-                                    u.CheckBoxConsolidate.Checked = True
-                                    u.ButtonRetrieve.PerformClick()
-                                    rows = CType(u.DataGridView1.DataSource, DataTable).Select()
-                                    AnswerFileDialog(u.SaveFileDialog1, file)
-                                    u.ButtonExport.PerformClick()
-                                    u.OK_Button.PerformClick()
-                                End Sub)
-            f.ButtonCommandUsage.PerformClick()
-            Assert.Single(rows)
-            Assert.Equal(Today.AddHours(8).AddMinutes(10), rows(0)("Stop"))
-            Assert.Contains("<Item>a.jpg</Item>", IO.File.ReadAllText(file))
-        Finally
-            f.Close()
-            IO.File.Delete(file)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub MailAlertsShowsAndSavesTheSettings()
         Dim f As frmMain = Ready()
         Try
@@ -140,6 +115,60 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub DistributionSendsTheFilesToLivePlayersAndRestartsThem()
+        Dim f As frmMain = Ready()
+        Dim folder As String = NewSoftwareFolder()
+        Try
+            AddPlayers(f, "P1", "P2")
+            ServerHost.Execute("alive P1")
+            Assert.True(WaitFor(Function() f.PlayerIsAlive("P1")))
+            Dim players As New List(Of String), texts As List(Of String) = Nothing
+            Answer(Of frmSoftwareDistribution)(Sub(w)
+                                                   ToPlayersPage(w, folder)
+                                                   players.AddRange(w.chlbP4SelectedPlayers.Items.Cast(Of String))
+                                                   texts = RunToEnd(w)
+                                               End Sub)
+            f.ButtonCommandDistributeNewSoftware.PerformClick()
+            Assert.Equal({"P1"}, players)
+            Assert.Equal("Distribution completed without errors.", texts(0))
+            Assert.True(IO.File.Exists(Path.Combine(Server.PlayerFolder("P1"), "bin", "a.dll")))
+            Assert.False(IO.File.Exists(Path.Combine(Server.PlayerFolder("P1"), "config.xml")))
+            Assert.Contains("Restart of the software sent to player P1.", f.OutputServerApplication.TextBox1.Text)
+        Finally
+            f.Close()
+            Directory.Delete(folder, True)
+            If Directory.Exists(Server.PlayerFolder("P1")) Then Directory.Delete(Server.PlayerFolder("P1"), True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UsageShowsMergedRowsAndExportsThem()
+        Dim f As frmMain = Ready()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "usage-p9.xml")
+        Try
+            AddPlayers(f, "P1")
+            AddUsage("P1 Morning|1|a.jpg|08:00|08:05", "P1 Morning|1|a.jpg|08:05|08:10")
+            Dim rows As DataRow() = Nothing
+            Answer(Of frmUsage)(Sub(u)
+                                    u.ButtonSelectAll.PerformClick()
+                                    u.CheckBoxConsolidate.Checked = True
+                                    u.ButtonRetrieve.PerformClick()
+                                    rows = CType(u.DataGridView1.DataSource, DataTable).Select()
+                                    AnswerFileDialog(u.SaveFileDialog1, file)
+                                    u.ButtonExport.PerformClick()
+                                    u.OK_Button.PerformClick()
+                                End Sub)
+            f.ButtonCommandUsage.PerformClick()
+            Assert.Single(rows)
+            Assert.Equal(Today.AddHours(8).AddMinutes(10), rows(0)("Stop"))
+            Assert.Contains("<Item>a.jpg</Item>", IO.File.ReadAllText(file))
+        Finally
+            f.Close()
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AboutShowsTheProgram()
         Dim f As frmMain = Ready()
         Try
@@ -151,6 +180,269 @@ Public Class AdminTests
             f.ButtonCommandAbout.PerformClick()
             Assert.Equal(ccProgramName, name)
         Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MainTabsSaveFromTheRibbonAndCloseFromTheTabMenu()
+        Dim f As frmMain = Ready()
+        Try
+            AddPlayers(f, "P1")
+            _ShowWarningPlayerModified = True
+            f.OpenPlayerInfo("P1")
+            Dim warned As Boolean
+            Answer(Of frmWarningPlayerModified)(Sub(d)
+                                                    warned = True
+                                                    d.btnOK.PerformClick()
+                                                End Sub)
+            Edit(f, "Hall")
+            Assert.True(warned)
+            f.DropDownCommandSave.PerformClick()
+            Assert.True(WaitFor(Function() f._server.Players(_clientid)(1).Description = "Hall"))
+            Assert.False(f.DropDownCommandSave.Enabled)
+            f.ContextMenuStripMainClose.PerformClick()
+            Assert.Equal(1, f.TabControlMain.TabPages.Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' The rules the jobs rest on.
+
+    <Fact>
+    Public Sub ServerOptionsRefuseValuesOutOfRange()
+        Dim o As New ServerOptions With {.Threshold = 3, .ArchiveDelete = 0, .SendInterval = 1}
+        Assert.Throws(Of Exception)(Sub() o.Threshold = -1)
+        Assert.Throws(Of Exception)(Sub() o.UsageDelete = -1)
+        Assert.Throws(Of Exception)(Sub() o.SendInterval = 0.5)
+        Assert.Equal({3.0, 0.0, 1.0}, {o.Threshold, o.ArchiveDelete, o.SendInterval})
+    End Sub
+
+    <Fact>
+    Public Sub ServerOptionsStoreCodesThatReadBackTheSame()
+        Dim f As frmMain = Ready()
+        Try
+            Answer(Of frmServerOptions)(Sub(d)
+                                            d.Properties.Action = ServerOptions.enumArchiveAction.Delete
+                                            d.Properties.DefaultPeriod = ServerOptions.enumDefaultAllocationPeriod.OneYear
+                                            d.Properties.Upload = Server.FTPUploadPlayersMode.fromIP
+                                            d.btnOK.PerformClick()
+                                        End Sub)
+            f.ButtonCommandServerOptions.PerformClick()
+            Dim keys As String() = {"Archive Action", "Player Send Thumbnails Enabled", "Default allocation period", "FTP upload mode"}
+            Assert.Equal({"1", "-1", "4", "1"}, keys.Select(Function(k) f._server.GetSetting(_clientid, k)))
+            Dim back As ServerOptions = Nothing
+            Answer(Of frmServerOptions)(Sub(d)
+                                            back = d.Properties
+                                            d.btnCancel.PerformClick()
+                                        End Sub)
+            f.ButtonCommandServerOptions.PerformClick()
+            Assert.Equal(ServerOptions.enumArchiveAction.Delete, back.Action)
+            Assert.True(back.SendThumbnails)
+            Assert.Equal(ServerOptions.enumDefaultAllocationPeriod.OneYear, back.DefaultPeriod)
+            Assert.Equal(Server.FTPUploadPlayersMode.fromIP, back.Upload)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TelevisionOptionsRefuseAMinimumAboveTheMaximum()
+        Dim f As frmMain = Ready()
+        Try
+            Dim texts As List(Of String) = Nothing, kept As Boolean
+            Answer(Of frmTelevisionOptions)(Sub(d)
+                                                d.Properties.MinimumChannel = 5 : d.Properties.MaximumChannel = 2
+                                                texts = AnswerMessage(DialogResult.OK)
+                                                d.btnOK.PerformClick()
+                                                kept = (d.DialogResult = DialogResult.None)
+                                                d.btnCancel.PerformClick()
+                                            End Sub)
+            f.ButtonCommandTelevisionOptions.PerformClick()
+            Assert.True(kept)
+            Assert.Equal("The value of the maximum channel number must be larger than the minimum channel number.", texts(0))
+            Assert.Null(f._server.GetSetting(_clientid, "Minimum television channel"))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UsageLabelsRowsWithTheTypeAskedFor()
+        Dim f As frmMain = Ready()
+        Try
+            AddPlayers(f, "P1")
+            AddUsage("P1 News|4|Headlines|08:00|08:05", "P1 |3|Channel 3|09:00|09:05")
+            Dim labels As New List(Of String)
+            Answer(Of frmUsage)(Sub(u)
+                                    u.ButtonSelectAll.PerformClick()
+                                    For i As Integer = 0 To 4
+                                        u.CheckedListBoxPlaylistTypes.SetItemChecked(i, u.CheckedListBoxPlaylistTypes.Items(i) = "Ticker")
+                                    Next
+                                    u.ButtonRetrieve.PerformClick()
+                                    labels.AddRange(CType(u.DataGridView1.DataSource, DataTable).Select().Select(Function(r) CStr(r("Playlist type"))))
+                                    u.OK_Button.PerformClick()
+                                End Sub)
+            f.ButtonCommandUsage.PerformClick()
+            Assert.Equal({"Ticker"}, labels)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UsageMergeJoinsOnlyBackToBackRowsAndKeepsTheRest()
+        Dim f As frmMain = Ready()
+        Try
+            AddPlayers(f, "P1", "O'Neil")
+            AddUsage("P1 Morning|1|a.jpg|08:00|08:05", "P1 Morning|1|a.jpg|08:05|08:10", "P1 Morning|1|a.jpg|10:00|10:05",
+                     "P1 Morning|1|b.jpg|09:00|09:05", "O'Neil Morning|1|c.jpg|08:00|08:05", "O'Neil Morning|1|c.jpg|08:05|08:10")
+            Dim rows As New List(Of String)
+            Answer(Of frmUsage)(Sub(u)
+                                    u.ButtonSelectAll.PerformClick()
+                                    u.CheckBoxConsolidate.Checked = True
+                                    u.ButtonRetrieve.PerformClick()
+                                    For Each r As DataRow In CType(u.DataGridView1.DataSource, DataTable).Rows
+                                        rows.Add(r("Player") & " " & r("Item") & " " & CDate(r("Start")).ToString("HH:mm") & "-" & CDate(r("Stop")).ToString("HH:mm"))
+                                    Next
+                                    u.OK_Button.PerformClick()
+                                End Sub)
+            f.ButtonCommandUsage.PerformClick()
+            Assert.Equal({"O'Neil c.jpg 08:00-08:10", "P1 a.jpg 08:00-08:10", "P1 a.jpg 10:00-10:05", "P1 b.jpg 09:00-09:05"}, rows.OrderBy(Function(x) x, StringComparer.Ordinal))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DistributionLeavesConfigurationUncheckedAndKeepsThePlayersAfterBack()
+        Dim f As frmMain = Ready()
+        Dim folder As String = NewSoftwareFolder()
+        Try
+            AddPlayers(f, "P1")
+            ServerHost.Execute("alive P1")
+            Assert.True(WaitFor(Function() f.PlayerIsAlive("P1")))
+            Dim files As New List(Of String), players As New List(Of String)
+            Answer(Of frmSoftwareDistribution)(Sub(w)
+                                                   ToPlayersPage(w, folder)
+                                                   For i As Integer = 0 To w.chlbP3Files.Items.Count - 1
+                                                       files.Add(w.chlbP3Files.Items(i) & " " & w.chlbP3Files.GetItemChecked(i))
+                                                   Next
+                                                   w.btnBack.PerformClick() : w.btnNext.PerformClick()
+                                                   players.AddRange(w.chlbP4SelectedPlayers.Items.Cast(Of String))
+                                                   w.btnCancel.PerformClick()
+                                               End Sub)
+            f.ButtonCommandDistributeNewSoftware.PerformClick()
+            Dim s As Char = Path.DirectorySeparatorChar
+            Assert.Equal({s & "config.xml False", s & "bin" & s & "a.dll True"}, files)
+            Assert.Equal({"P1"}, players)
+        Finally
+            f.Close()
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DistributionFromAFolderEndingInASeparatorSendsWholeRelativePaths()
+        Dim f As frmMain = Ready()
+        Dim folder As String = NewSoftwareFolder()
+        Try
+            AddPlayers(f, "P1")
+            ServerHost.Execute("alive P1")
+            Assert.True(WaitFor(Function() f.PlayerIsAlive("P1")))
+            Answer(Of frmSoftwareDistribution)(Sub(w)
+                                                   ToPlayersPage(w, folder & Path.DirectorySeparatorChar)
+                                                   RunToEnd(w)
+                                               End Sub)
+            f.ButtonCommandDistributeNewSoftware.PerformClick()
+            Assert.True(IO.File.Exists(Path.Combine(Server.PlayerFolder("P1"), "bin", "a.dll")))
+        Finally
+            f.Close()
+            Directory.Delete(folder, True)
+            If Directory.Exists(Server.PlayerFolder("P1")) Then Directory.Delete(Server.PlayerFolder("P1"), True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ServerPropertiesShowTheLicenceTypeAndEndDate()
+        Dim f As frmMain = Connected()
+        Try
+            Dim refused As ServerProperties = GetField(f, "_serverproperties")
+            Assert.Null(refused.Type)
+            Assert.Equal(0.0, refused.MaximumPlayers)
+        Finally
+            f.Close()
+        End Try
+        Dim p As New ServerProperties("localhost", "8000")
+        p.LicenseInfo(1, Date.MaxValue, 2, 10)
+        Assert.Equal("Trial", p.Type)
+        Assert.Equal(New Date(9999, 12, 31), p.EndDate)
+        p.LicenseInfo(2, #1/1/2030#, 3, 20)
+        Assert.Equal("Full license", p.Type)
+        p.LicenseInfo(0, #1/1/2030#, 0, 0)
+        Assert.Equal("Full license", p.Type)
+        Assert.Equal(20.0, p.MaximumPlayers)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheProgramAsksToSaveEachModifiedTab()
+        Dim f As frmMain = Ready()
+        Try
+            AddPlayers(f, "P1", "P2")
+            _ShowWarningPlayerModified = False
+            f.OpenPlayerInfo("P1") : Edit(f, "Hall")
+            f.OpenPlayerInfo("P2") : Edit(f, "Entrance")
+            Dim texts = AnswerMessages(DialogResult.Yes, DialogResult.Cancel)
+            f.Close()
+            Assert.Equal(2, texts.Count)
+            Assert.True(f.Visible)
+            Assert.Equal(2, f.TabControlMain.TabPages.Count)
+            texts = AnswerMessages(DialogResult.No)
+            f.Close()
+            Assert.False(f.Visible)
+            Dim saved = f._server.Players(_clientid).Cast(Of Server.Player).Select(Function(p) p.Description)
+            Assert.Equal({"Hall", Nothing}, saved)
+        Finally
+            _ShowWarningPlayerModified = True
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CloseAllButClosesTheOtherEditorTabs()
+        Dim f As frmMain = Ready()
+        Try
+            AddPlayers(f, "P1", "P2", "P3")
+            _ShowWarningPlayerModified = False
+            f.OpenPlayerInfo("P1") : Edit(f, "Hall")
+            f.OpenPlayerInfo("P3") : f.OpenPlayerInfo("P2")
+            Dim texts = AnswerMessages(DialogResult.No)
+            f.ContextMenuStripMainCloseAllBut.PerformClick()
+            Assert.Single(texts)
+            Assert.Equal({"Start", "Player P2"}, f.TabControlMain.TabPages.Cast(Of TabPage).Select(Function(t) t.Text))
+        Finally
+            _ShowWarningPlayerModified = True
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ModifiedWarningIsNotShownAgainWhenAsked()
+        Dim f As frmMain = Ready()
+        Dim warnings As New List(Of frmWarningPlayerModified)
+        Dim closer As System.Windows.Forms.Timer = CloseEvery(warnings, Sub(d) d.chbDoNotShow.Checked = True)
+        Try
+            _ShowWarningPlayerModified = True
+            AddPlayers(f, "P1", "P2")
+            f.OpenPlayerInfo("P1") : Edit(f, "Hall")
+            f.OpenPlayerInfo("P2") : Edit(f, "Entrance")
+            Assert.Single(warnings)
+            Assert.False(_ShowWarningPlayerModified)
+        Finally
+            closer.Stop()
+            _ShowWarningPlayerModified = True
+            AnswerMessages(DialogResult.No, DialogResult.No)
             f.Close()
         End Try
     End Sub
@@ -169,6 +461,77 @@ Public Class AdminTests
         Next
         Assert.True(WaitFor(Function() f._players.Count = names.Length))
     End Sub
+
+    ''' <summary>Usage rows "PLAYER PLAYLIST|TYPE|ITEM|HH:mm|HH:mm" of today, as a player reports them.</summary>
+    Private Shared Sub AddUsage(ParamArray rows As String())
+        Dim d As String = Today.ToString("yyyy-MM-dd ")
+        For Each row As String In rows
+            Dim f As String() = row.Split("|"c)
+            ServerHost.Execute("usage " & f(0) & "|" & f(1) & "|" & f(2) & "|" & d & f(3) & "|" & d & f(4))
+        Next
+    End Sub
+
+    ''' <summary>Edits the description of the selected player tab in the property grid.</summary>
+    Private Shared Sub Edit(f As frmMain, description As String)
+        CType(f.PropertyGrid1.SelectedObject, PlayerProperties).Description = description
+        Pump()
+    End Sub
+
+    ''' <summary>A new software version: bin/a.dll and a configuration file config.xml.</summary>
+    Private Shared Function NewSoftwareFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "software-p9")
+        Directory.CreateDirectory(Path.Combine(folder, "bin"))
+        IO.File.WriteAllText(Path.Combine(folder, "bin", "a.dll"), "new")
+        IO.File.WriteAllText(Path.Combine(folder, "config.xml"), "<config/>")
+        Return folder
+    End Function
+
+    ''' <summary>Wizard pages 1-3: agree, choose the folder, keep the proposed files.</summary>
+    Private Shared Sub ToPlayersPage(w As frmSoftwareDistribution, folder As String)
+        w.chkAgree.Checked = True : w.btnNext.PerformClick()
+        w.txtP2SelectedFolder.Text = folder : w.btnNext.PerformClick()
+        w.btnNext.PerformClick()
+    End Sub
+
+    ''' <summary>Wizard pages 4-5: all players, run, wait for the closing message, close.</summary>
+    Private Shared Function RunToEnd(w As frmSoftwareDistribution) As List(Of String)
+        w.btnP4Select.PerformClick() : w.btnNext.PerformClick()
+        Dim texts As List(Of String) = AnswerMessage(DialogResult.OK)
+        w.btnRun.PerformClick()
+        WaitFor(Function() texts.Count > 0, 60)
+        w.btnRun.PerformClick()
+        Return texts
+    End Function
+
+    ''' <summary>Answers the next message boxes in turn with these results; collects their texts.</summary>
+    Private Shared Function AnswerMessages(ParamArray results As DialogResult()) As List(Of String)
+        Dim texts As New List(Of String), answered As New List(Of Form)
+        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm" AndAlso Not answered.Contains(x))
+                                 If dlg Is Nothing Then Return
+                                 answered.Add(dlg)
+                                 texts.Add(CStr(GetField(dlg, "msgbox_text")))
+                                 dlg.DialogResult = results(texts.Count - 1)
+                                 If texts.Count = results.Length Then tmr.Stop()
+                             End Sub
+        tmr.Start()
+        Return texts
+    End Function
+
+    ''' <summary>Closes every dialog of type T that shows, after answer; until the timer is stopped.</summary>
+    Private Shared Function CloseEvery(Of T As Form)(shown As List(Of T), answer As Action(Of T)) As System.Windows.Forms.Timer
+        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim dlg = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso Not shown.Contains(x))
+                                 If dlg Is Nothing Then Return
+                                 shown.Add(dlg)
+                                 answer(dlg)
+                                 dlg.DialogResult = DialogResult.OK
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
 
     ''' <summary>When the file dialog shows, the file name is typed in it and Open/Save clicked.</summary>
     Private Shared Sub AnswerFileDialog(dialog As FileDialog, file As String)

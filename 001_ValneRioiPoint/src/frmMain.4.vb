@@ -31,7 +31,7 @@ Partial Public Class frmMain
         SaveApplicationSettings()
 
         Try
-            For Each tab As TabPage In TabControlMain.TabPages
+            For Each tab As TabPage In New ArrayList(TabControlMain.TabPages)
                 Dim isModified As Boolean = False
 
                 If TypeOf tab Is PlayerTab Then

@@ -555,7 +555,7 @@ Partial Public Class frmMain
         selectedtab = TabControlMain.SelectedTab
         If selectedtab Is Nothing Then Exit Sub
 
-        For Each tabitem As TabPage In TabControlMain.TabPages
+        For Each tabitem As TabPage In New ArrayList(TabControlMain.TabPages)
             ' The selected tab is skipped, so it always stays open. Tabs of a type not listed
             ' below are never removed.
             If tabitem.Equals(selectedtab) Then Continue For

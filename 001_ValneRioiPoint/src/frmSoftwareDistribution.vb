@@ -158,8 +158,6 @@ Public Class frmSoftwareDistribution
 
         If _index = 4 Then
 
-            chlbP4SelectedPlayers.Items.Clear()
-
             If bPlayerListLoaded = False Then
 
                 bPlayerListLoaded = True
@@ -206,8 +204,7 @@ Public Class frmSoftwareDistribution
             ' configuration files.
             If fi.Extension.ToLower = ".xml" Then
                 ' Entries keep the part of the full name after the chosen folder, so they start
-                ' with the separator. The send step relies on this when it strips one more
-                ' character.
+                ' with the separator unless the folder text ends in one.
                 chlbP3Files.Items.Add(Mid(fi.FullName, Len(Path) + 1), False)
             Else
                 chlbP3Files.Items.Add(Mid(fi.FullName, Len(Path) + 1), True)
@@ -389,9 +386,9 @@ Public Class frmSoftwareDistribution
                         fs.Close()
 
                         ' The key is the folder text plus the list entry. Mid skips the folder and
-                        ' one more character, so a player receives the relative path. With folder
-                        ' C:\New, the list holds \bin\a.dll and the player gets bin\a.dll.
-                        Server.PutFile(_clientid, en.Current.value, Mid(enf.Current.value, Len(txtP2SelectedFolder.Text) + 2), mydata)
+                        ' the separator after it, so a player receives the relative path. With folder
+                        ' C:\New or C:\New\, the player gets bin\a.dll.
+                        Server.PutFile(_clientid, en.Current.value, Mid(enf.Current.value, Len(txtP2SelectedFolder.Text) + 1).TrimStart(Path.DirectorySeparatorChar), mydata)
                         ' ProgressBar.Value throws if set above Maximum, so every step is guarded.
                         If ProgressBar1.Value < ProgressBar1.Maximum Then ProgressBar1.Value += 1
                     Loop

@@ -120,7 +120,7 @@ Public Class frmUsage
             If CheckBoxConsolidate.Checked Then ProgressBarOverall.Value += 1
             ' This computed column is evaluated from Type on every read. Any code outside 1 to 5
             ' shows as "Unknown".
-            Dim typeCol As New DataColumn("Playlist type", GetType(String), "IIf([Type]=1,'Video playlist',IIf([Type]=2,'Audio playlist',IIf([Type]=3,'Ticker',IIf([Type]=4,'Video signal',IIf([Type]=5,'Streaming video','Unknown')))))")
+            Dim typeCol As New DataColumn("Playlist type", GetType(String), "IIf([Type]=1,'Video playlist',IIf([Type]=2,'Audio playlist',IIf([Type]=3,'Video signal',IIf([Type]=4,'Ticker',IIf([Type]=5,'Streaming video','Unknown')))))")
             r.Columns.Add(typeCol)
             If CheckBoxConsolidate.Checked Then
                 Dim consolidated As DataTable
@@ -167,10 +167,7 @@ Public Class frmUsage
                         ' The date literal is written as month/day/year with milliseconds. The
                         ' strict ">" leaves out the source row itself and keeps only later entries
                         ' of the same type, player and item.
-                        Strel = CStr("Type=" & r.Rows(i).Item("Type") & " AND Player='" & QuoteSafe(strPlayer) & "'" & " AND Item='" & QuoteSafe(strItem) & "'" & " AND Start > #" & t.Month & "/" & t.Day & "/" & t.Year & " " & t.Hour & ":" & t.Minute & ":" & t.Second & "." & Format(t.Millisecond, "000") & "# " & "")
-                        If r.Rows(i).Item("Type") = 1 Then
-                            r.Rows(i).Item("Type") = r.Rows(i).Item("Type")
-                        End If
+                        Strel = CStr("Type=" & r.Rows(i).Item("Type") & " AND Player='" & strPlayer & "'" & " AND Item='" & strItem & "'" & " AND Start > #" & t.Month & "/" & t.Day & "/" & t.Year & " " & t.Hour & ":" & t.Minute & ":" & t.Second & "." & Format(t.Millisecond, "000") & "# " & "")
                         ' Sorting by start lets the loop below walk the following entries in time
                         ' order and stop at the first gap.
                         Dv = New DataView(r, Strel, "start", DataViewRowState.CurrentRows)
