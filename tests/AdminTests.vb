@@ -35,7 +35,7 @@ Public Class AdminTests
                                              m.btnOK.PerformClick()
                                          End Sub)
             Answer(Of frmServerOptions)(Sub(d)
-                                            d.Properties.MappedDrives = New ServerOptions.MappedDrivesEditor().EditValue(Nothing, New EditorService, d.Properties.MappedDrives)
+                                            EditInGrid(d.PropertyGrid1, "MappedDrives")
                                             d.btnOK.PerformClick()
                                         End Sub)
             f.ButtonCommandServerOptions.PerformClick()
@@ -55,7 +55,7 @@ Public Class AdminTests
                                      End Sub)
             Answer(Of frmTelevisionOptions)(Sub(d)
                                                 d.Properties.MinimumChannel = 2 : d.Properties.MaximumChannel = 4
-                                                d.Properties.Channels = New TelevisionOptions.ChannelsEditor().EditValue(Nothing, New EditorService, d.Properties.Channels)
+                                                EditInGrid(d.PropertyGrid1, "Channel names")
                                                 d.btnOK.PerformClick()
                                             End Sub)
             f.ButtonCommandTelevisionOptions.PerformClick()
@@ -410,6 +410,26 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub ClosingAModifiedTabAsksToSaveAndCancelKeepsIt()
+        Dim f As frmMain = Ready()
+        Try
+            AddPlayers(f, "P1")
+            _ShowWarningPlayerModified = False
+            f.OpenPlayerInfo("P1") : Edit(f, "Hall")
+            Dim texts = AnswerMessages(DialogResult.Cancel, DialogResult.Yes)
+            f.ContextMenuStripMainClose.PerformClick()
+            Assert.Equal(2, f.TabControlMain.TabPages.Count)
+            f.ContextMenuStripMainClose.PerformClick()
+            Assert.Equal({"Do you want to save the changes?", "Do you want to save the changes?"}, texts)
+            Assert.Equal(1, f.TabControlMain.TabPages.Count)
+            Assert.True(WaitFor(Function() f._server.Players(_clientid)(1).Description = "Hall"))
+        Finally
+            _ShowWarningPlayerModified = True
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CloseAllButClosesTheOtherEditorTabs()
         Dim f As frmMain = Ready()
         Try
@@ -544,6 +564,17 @@ Public Class AdminTests
                                  CType(field(GetType(FileDialog), "openSaveButton"), Button).PerformClick()
                              End Sub
         tmr.Start()
+    End Sub
+
+    ''' <summary>Opens the editor of the grid row with this label, as its "..." button does, and keeps the result.</summary>
+    Private Shared Sub EditInGrid(grid As PropertyGrid, label As String)
+        Dim root As GridItem = grid.SelectedGridItem
+        Do While root.Parent IsNot Nothing
+            root = root.Parent
+        Loop
+        Dim row As GridItem = root.GridItems.Cast(Of GridItem).SelectMany(Function(c) c.GridItems.Cast(Of GridItem)).First(Function(x) x.Label = label)
+        Dim editor = CType(row.PropertyDescriptor.GetEditor(GetType(Drawing.Design.UITypeEditor)), Drawing.Design.UITypeEditor)
+        row.PropertyDescriptor.SetValue(grid.SelectedObject, editor.EditValue(Nothing, New EditorService, row.Value))
     End Sub
 
     ''' <summary>Shows a property editor's dialog as the property grid does.</summary>

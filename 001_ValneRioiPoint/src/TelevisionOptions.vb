@@ -48,10 +48,11 @@ Public Class TelevisionOptions
     End Property
 
     ''' <summary>
-    ''' Provides editing function to the channels value.
+    ''' Provides editing function to the channels value. The label differs from the category name,
+    ''' because a property grid that keys its rows by label drops a row labelled like its category.
     ''' </summary>
     <Editor(GetType(ChannelsEditor), GetType(UITypeEditor)), _
-    Category("Channels"), _
+    Category("Channels"), DisplayName("Channel names"), _
     Browsable(True), [ReadOnly](False), _
     Bindable(False), DefaultValue(""), DesignOnly(False), _
     Description("Give names to your channel numbers.")> _
