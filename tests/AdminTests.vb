@@ -393,6 +393,7 @@ Public Class AdminTests
             _ShowWarningPlayerModified = False
             f.OpenPlayerInfo("P1") : Edit(f, "Hall")
             f.OpenPlayerInfo("P2") : Edit(f, "Entrance")
+            _ShowWarningPlayerModified = True
             Dim texts = AnswerMessages(DialogResult.Yes, DialogResult.Cancel)
             f.Close()
             Assert.Equal(2, texts.Count)
