@@ -197,23 +197,28 @@ Public Class AssignmentEditor
     Private _Assignments As New Collection
     Public Property Assignments() As Collection
         Get
-            ' The getter changes the held objects in place. It removes the offset added by the
+            ' The getter hands back copies of the held objects. It removes the offset added by the
             ' setter, so type 2 loses 50 and type 5 loses 75. For example, 151 is handed back as
             ' 101.
+            Dim c As New Collection
             For Each ass As ValneRio.IPoint.Server.Assignment In _Assignments
+                ass = CopyOf(ass)
                 If ass.Type = 2 Then
                     ass.Priority = ass.Priority - 50
                 ElseIf ass.Type = 5 Then
                     ass.Priority = ass.Priority - 75
                 End If
+                c.Add(ass)
             Next
-            Return _Assignments
+            Return c
         End Get
         Set(ByVal value As Collection)
             If value IsNot Nothing Then
                 ' Offsets are applied before each item is added and drawn. The drawing and
-                ' colouring code reads the offset priority, so the order matters.
+                ' colouring code reads the offset priority, so the order matters. They go on
+                ' copies, so the caller's objects keep their priorities after a Cancel.
                 For Each ass As ValneRio.IPoint.Server.Assignment In value
+                    ass = CopyOf(ass)
                     If ass.Type = 2 Then
                         ass.Priority = ass.Priority + 50
                     ElseIf ass.Type = 5 Then
@@ -234,6 +239,16 @@ Public Class AssignmentEditor
             FormatTimeLineItems()
         End Set
     End Property
+
+    ''' <summary>A copy of the assignment, made through serialization.</summary>
+    Private Shared Function CopyOf(ByVal ass As ValneRio.IPoint.Server.Assignment) As ValneRio.IPoint.Server.Assignment
+        Using ms As New System.IO.MemoryStream
+            Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            bf.Serialize(ms, ass)
+            ms.Position = 0
+            Return bf.Deserialize(ms)
+        End Using
+    End Function
 
     Public Property Changed() As Boolean
         Get
@@ -812,9 +827,9 @@ Public Class AssignmentEditor
                 If Not _Player Is Nothing Then
                     ' The unused group or player id is sent as 0. When both a player and a group
                     ' are set, the player wins.
-                    _server.SaveAssignments(_clientid, 0, _Player.DBID, _Assignments)
+                    _server.SaveAssignments(_clientid, 0, _Player.DBID, Assignments)
                 ElseIf Not _Group Is Nothing Then
-                    _server.SaveAssignments(_clientid, _Group.DBID, 0, _Assignments)
+                    _server.SaveAssignments(_clientid, _Group.DBID, 0, Assignments)
                 End If
                 ' Runs only when SaveAssignments returns. On an exception the message is shown and
                 ' Save stays enabled.

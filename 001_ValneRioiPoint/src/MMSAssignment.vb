@@ -74,7 +74,9 @@ Public Class MMSAssignment
                     .Player = ""
                 End If
 
-                .Priority = ComboBoxPriority.SelectedItem
+                ' The list runs from Lowest to Highest, and the editor adds 75: Lowest gives 104
+                ' (179, its "Lowest" lane) and Highest 100 (175).
+                .Priority = 104 - ComboBoxPriority.SelectedIndex
                 .Type = 5
                 .MMSChannel = TextBoxMMSChannel.Text
                 If RadioButtonFullScreen.Checked Then
@@ -131,10 +133,10 @@ Public Class MMSAssignment
         Set(ByVal Value As Server.Assignment)
             _assignment = Value
             If Not Value Is Nothing Then
-                ' The combo index is the stored priority minus 175, so the five items added in New
-                ' must be consecutive values in that order; 177 selects index 2, the third item. A
-                ' value outside 175 to 179 makes SelectedIndex throw ArgumentOutOfRangeException.
-                ComboBoxPriority.SelectedIndex = Value.Priority - 175
+                ' The combo index counts up from 179 (Lowest) to 175 (Highest), the order of the
+                ' five items added in New; 177 selects index 2, Normal. A value outside 175 to 179
+                ' makes SelectedIndex throw ArgumentOutOfRangeException.
+                ComboBoxPriority.SelectedIndex = 179 - Value.Priority
 
                 TextBoxMMSChannel.Text = Value.MMSChannel
                 GetPreview()

@@ -239,7 +239,7 @@ Public Class VideoSignalAssignment
         If File.Exists(value) Then Me.Icon = New Icon(value)
 
         ' Filled here only if the Assignment setter has not already filled the list, so the
-        ' setter's selection survives Load.
+        ' setter's selection survives Load. A new assignment starts on the first channel.
         If Me.ComboboxTVChannel.Items.Count = 0 And _TelevisionChannels.Count > 0 Then
             Dim channel As Object
             Me.ComboboxTVChannel.Items.Clear()
@@ -253,6 +253,7 @@ Public Class VideoSignalAssignment
                     Me.ComboboxTVChannel.Items.Add(s)
                 End If
             Next
+            Me.ComboboxTVChannel.SelectedIndex = 0
         End If
     End Sub
 
