@@ -41,6 +41,13 @@ Public Class OutputWindow
         ' A failing step is skipped, so Add never raises to its caller.
         On Error Resume Next
 
+        ' Lines from the timer and server threads are written on the window's own thread: under
+        ' Mono, scrolling the text box from another thread deadlocks with the UI thread.
+        If InvokeRequired Then
+            BeginInvoke(New Action(Of String)(AddressOf Add), s)
+            Exit Sub
+        End If
+
         Dim d As DateTime = Now
 
         s = d.Date & "  " & Format(d.Hour, "00") & ":" & Format(d.Minute, "00") & ":" & Format(d.Second, "00") & "  " & s
