@@ -446,7 +446,7 @@ Partial Class frmMain
         Me.StatusStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tssServer, Me.tssServerInfo, Me.ToolStripProgressBar})
         Me.StatusStrip.Location = New System.Drawing.Point(0, 739)
         Me.StatusStrip.Name = "StatusStrip"
-        Me.StatusStrip.Size = New System.Drawing.Size(1184, 22)
+        Me.StatusStrip.Size = New System.Drawing.Size(1008, 22)
         Me.StatusStrip.TabIndex = 2
         '
         'tssServer
@@ -472,7 +472,7 @@ Partial Class frmMain
         Me.PanelMain.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelMain.Location = New System.Drawing.Point(0, 110)
         Me.PanelMain.Name = "PanelMain"
-        Me.PanelMain.Size = New System.Drawing.Size(1184, 629)
+        Me.PanelMain.Size = New System.Drawing.Size(1008, 629)
         Me.PanelMain.TabIndex = 1
         '
         'SplitContainerMain
@@ -489,7 +489,7 @@ Partial Class frmMain
         'SplitContainerMain.Panel2
         '
         Me.SplitContainerMain.Panel2.Controls.Add(Me.TabControlOutputs)
-        Me.SplitContainerMain.Size = New System.Drawing.Size(1184, 629)
+        Me.SplitContainerMain.Size = New System.Drawing.Size(1008, 629)
         Me.SplitContainerMain.SplitterDistance = 470
         Me.SplitContainerMain.TabIndex = 0
         '
@@ -506,7 +506,7 @@ Partial Class frmMain
         'SplitContainerTop.Panel2
         '
         Me.SplitContainerTop.Panel2.Controls.Add(Me.SplitContainerMiddleRight)
-        Me.SplitContainerTop.Size = New System.Drawing.Size(1184, 470)
+        Me.SplitContainerTop.Size = New System.Drawing.Size(1008, 470)
         Me.SplitContainerTop.SplitterDistance = 250
         Me.SplitContainerTop.TabIndex = 0
         '
@@ -806,8 +806,8 @@ Partial Class frmMain
         'SplitContainerMiddleRight.Panel2
         '
         Me.SplitContainerMiddleRight.Panel2.Controls.Add(Me.PropertyGrid1)
-        Me.SplitContainerMiddleRight.Size = New System.Drawing.Size(930, 470)
-        Me.SplitContainerMiddleRight.SplitterDistance = 650
+        Me.SplitContainerMiddleRight.Size = New System.Drawing.Size(754, 470)
+        Me.SplitContainerMiddleRight.SplitterDistance = 474
         Me.SplitContainerMiddleRight.TabIndex = 0
         '
         'TabControlMain
@@ -819,7 +819,7 @@ Partial Class frmMain
         Me.TabControlMain.Location = New System.Drawing.Point(0, 0)
         Me.TabControlMain.Name = "TabControlMain"
         Me.TabControlMain.SelectedIndex = 0
-        Me.TabControlMain.Size = New System.Drawing.Size(650, 470)
+        Me.TabControlMain.Size = New System.Drawing.Size(474, 470)
         Me.TabControlMain.TabIndex = 0
         '
         'ContextMenuStripMain
@@ -858,7 +858,7 @@ Partial Class frmMain
         Me.TabPageStart.Controls.Add(Me.SplitContainer1)
         Me.TabPageStart.Location = New System.Drawing.Point(4, 22)
         Me.TabPageStart.Name = "TabPageStart"
-        Me.TabPageStart.Size = New System.Drawing.Size(642, 444)
+        Me.TabPageStart.Size = New System.Drawing.Size(466, 444)
         Me.TabPageStart.TabIndex = 0
         Me.TabPageStart.Text = "Start"
         Me.TabPageStart.UseVisualStyleBackColor = True
@@ -879,7 +879,7 @@ Partial Class frmMain
         'SplitContainer1.Panel2
         '
         Me.SplitContainer1.Panel2.Controls.Add(Me.Panel2)
-        Me.SplitContainer1.Size = New System.Drawing.Size(642, 444)
+        Me.SplitContainer1.Size = New System.Drawing.Size(466, 444)
         Me.SplitContainer1.SplitterDistance = 90
         Me.SplitContainer1.TabIndex = 0
         '
@@ -896,7 +896,7 @@ Partial Class frmMain
         Me.FlowLayoutPanel2.Location = New System.Drawing.Point(0, 24)
         Me.FlowLayoutPanel2.Name = "FlowLayoutPanel2"
         Me.FlowLayoutPanel2.Padding = New System.Windows.Forms.Padding(6)
-        Me.FlowLayoutPanel2.Size = New System.Drawing.Size(642, 66)
+        Me.FlowLayoutPanel2.Size = New System.Drawing.Size(466, 66)
         Me.FlowLayoutPanel2.TabIndex = 1
         '
         'LinkLabelAddANewPlayer
@@ -968,7 +968,7 @@ Partial Class frmMain
         Me.Label1.Location = New System.Drawing.Point(0, 0)
         Me.Label1.Name = "Label1"
         Me.Label1.Padding = New System.Windows.Forms.Padding(6, 6, 0, 0)
-        Me.Label1.Size = New System.Drawing.Size(642, 24)
+        Me.Label1.Size = New System.Drawing.Size(466, 24)
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "What do you want to do?"
         '
@@ -978,7 +978,7 @@ Partial Class frmMain
         Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel2.Location = New System.Drawing.Point(0, 0)
         Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New System.Drawing.Size(642, 350)
+        Me.Panel2.Size = New System.Drawing.Size(466, 350)
         Me.Panel2.TabIndex = 0
         '
         'FlowLayoutPanel1
@@ -988,7 +988,7 @@ Partial Class frmMain
         Me.FlowLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FlowLayoutPanel1.Location = New System.Drawing.Point(0, 0)
         Me.FlowLayoutPanel1.Name = "FlowLayoutPanel1"
-        Me.FlowLayoutPanel1.Size = New System.Drawing.Size(642, 350)
+        Me.FlowLayoutPanel1.Size = New System.Drawing.Size(466, 350)
         Me.FlowLayoutPanel1.TabIndex = 0
         '
         'ContextMenuStripFlowPanel
@@ -1079,7 +1079,7 @@ Partial Class frmMain
         Me.TabControlOutputs.Location = New System.Drawing.Point(0, 0)
         Me.TabControlOutputs.Name = "TabControlOutputs"
         Me.TabControlOutputs.SelectedIndex = 0
-        Me.TabControlOutputs.Size = New System.Drawing.Size(1184, 155)
+        Me.TabControlOutputs.Size = New System.Drawing.Size(1008, 155)
         Me.TabControlOutputs.TabIndex = 0
         '
         'TabSchedulerOutput
@@ -1087,7 +1087,7 @@ Partial Class frmMain
         Me.TabSchedulerOutput.Controls.Add(Me.OutputWindowApplication)
         Me.TabSchedulerOutput.Location = New System.Drawing.Point(4, 22)
         Me.TabSchedulerOutput.Name = "TabSchedulerOutput"
-        Me.TabSchedulerOutput.Size = New System.Drawing.Size(1176, 129)
+        Me.TabSchedulerOutput.Size = New System.Drawing.Size(1000, 129)
         Me.TabSchedulerOutput.TabIndex = 0
         Me.TabSchedulerOutput.Text = "Scheduler"
         Me.TabSchedulerOutput.UseVisualStyleBackColor = True
@@ -1098,7 +1098,7 @@ Partial Class frmMain
         Me.OutputWindowApplication.Location = New System.Drawing.Point(0, 0)
         Me.OutputWindowApplication.Name = "OutputWindowApplication"
         Me.OutputWindowApplication.OutputType = ValneRio.IPoint.OutputWindow.LoggingType.Scheduler
-        Me.OutputWindowApplication.Size = New System.Drawing.Size(1176, 129)
+        Me.OutputWindowApplication.Size = New System.Drawing.Size(1000, 129)
         Me.OutputWindowApplication.TabIndex = 0
         '
         'TabServerOutput
@@ -1106,7 +1106,7 @@ Partial Class frmMain
         Me.TabServerOutput.Controls.Add(Me.OutputServerApplication)
         Me.TabServerOutput.Location = New System.Drawing.Point(4, 22)
         Me.TabServerOutput.Name = "TabServerOutput"
-        Me.TabServerOutput.Size = New System.Drawing.Size(1176, 129)
+        Me.TabServerOutput.Size = New System.Drawing.Size(1000, 129)
         Me.TabServerOutput.TabIndex = 1
         Me.TabServerOutput.Text = "Server"
         Me.TabServerOutput.UseVisualStyleBackColor = True
@@ -1117,7 +1117,7 @@ Partial Class frmMain
         Me.OutputServerApplication.Location = New System.Drawing.Point(0, 0)
         Me.OutputServerApplication.Name = "OutputServerApplication"
         Me.OutputServerApplication.OutputType = ValneRio.IPoint.OutputWindow.LoggingType.Server
-        Me.OutputServerApplication.Size = New System.Drawing.Size(1176, 129)
+        Me.OutputServerApplication.Size = New System.Drawing.Size(1000, 129)
         Me.OutputServerApplication.TabIndex = 0
         '
         'TabErrors
@@ -1125,7 +1125,7 @@ Partial Class frmMain
         Me.TabErrors.Controls.Add(Me.OutputWindowErrors)
         Me.TabErrors.Location = New System.Drawing.Point(4, 22)
         Me.TabErrors.Name = "TabErrors"
-        Me.TabErrors.Size = New System.Drawing.Size(1176, 129)
+        Me.TabErrors.Size = New System.Drawing.Size(1000, 129)
         Me.TabErrors.TabIndex = 2
         Me.TabErrors.Text = "Errors"
         Me.TabErrors.UseVisualStyleBackColor = True
@@ -1136,7 +1136,7 @@ Partial Class frmMain
         Me.OutputWindowErrors.Location = New System.Drawing.Point(0, 0)
         Me.OutputWindowErrors.Name = "OutputWindowErrors"
         Me.OutputWindowErrors.OutputType = ValneRio.IPoint.OutputWindow.LoggingType.Errors
-        Me.OutputWindowErrors.Size = New System.Drawing.Size(1176, 129)
+        Me.OutputWindowErrors.Size = New System.Drawing.Size(1000, 129)
         Me.OutputWindowErrors.TabIndex = 0
         '
         'ContextMenuStripOutputTabs
@@ -1160,7 +1160,7 @@ Partial Class frmMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1184, 761)
+        Me.ClientSize = New System.Drawing.Size(1008, 761)
         Me.Controls.Add(Me.PanelMain)
         Me.Controls.Add(Me.StatusStrip)
         Me.Controls.Add(Me.Ribbon1)
