@@ -190,6 +190,8 @@ Partial Public Class frmMain
         tssServer.Text = "Disconnected from server"
 
         _tmr = New Timers.Timer
+        ' Each tick touches controls and may show a dialog, so it runs on this window's thread.
+        _tmr.SynchronizingObject = Me
         _tmr.Interval = 1000
         _tmr.AutoReset = False
         _tmr.Start()
