@@ -151,7 +151,7 @@ End Class
 Public Class NotificationTests
     <Fact>
     Public Sub LoadingFillsTheTreesFromTheServer()
-        Dim f As frmMain = Connected(False)
+        Dim f As frmMain = LoadedPassive()
         Try
             f._server.AddPlayer(_clientid, New Player With {.Name = "P1"})
             f._server.AddGroup(_clientid, New Group With {.Name = "G1"})
@@ -190,14 +190,12 @@ Public Class NotificationTests
     End Sub
 
     <Fact>
-    Public Sub PolledChangesReachTheWindowOnTheTimerTick()
-        Dim f As frmMain = Loaded(False)
+    Public Sub PolledAddChangeAndDeleteReachTheWindowOnTheTimerTick()
+        Dim f As frmMain = LoadedPassive()
         SetField(f, "_canconnect", True)
         Try
             f._server.AddTicker(_clientid, New Ticker With {.Name = "T1"})
-            Invoke(f, "_tmr_Elapsed", Nothing, Nothing)
-            Assert.True(WaitFor(Function() Texts(f.tvTickers.Nodes).SequenceEqual({"T1"})))
-            Dim t As Ticker = f.tvTickers.Nodes(0).Tag
+            Dim t As Ticker = f._server.Tickers(_clientid)(1)
             t.Name = "T2"
             f._server.EditTicker(_clientid, t)
             Invoke(f, "_tmr_Elapsed", Nothing, Nothing)
@@ -235,6 +233,18 @@ Public Class NotificationTests
 
     Private Shared Function Texts(nodes As TreeNodeCollection) As String()
         Return nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Loaded(False) ends up active: frmMain_Load sets ServerActiveConnection from the config file
+    ''' (under the test runner the default, "1"). So the window registers again, passive.
+    ''' </summary>
+    Private Shared Function LoadedPassive() As frmMain
+        Dim f As frmMain = Loaded(False)
+        f._server.Disconnect(_clientid)
+        ServerActiveConnection = False
+        Invoke(f, "ConnectServer")
+        Return f
     End Function
 End Class
 

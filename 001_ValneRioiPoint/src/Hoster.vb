@@ -155,6 +155,9 @@ Public Class Hoster
                                     Me.PlayerDisconnected(.ID)
                                 End With
                         End Select
+                        ' The main form's queued tree update for this item lands before the next
+                        ' item looks its node up (an Added followed by a Changed in one batch).
+                        Application.DoEvents()
                     Next
                 End If
             End If
