@@ -151,7 +151,7 @@ End Class
 Public Class NotificationTests
     <Fact>
     Public Sub LoadingFillsTheTreesFromTheServer()
-        Dim f As frmMain = LoadedPassive()
+        Dim f As frmMain = Loaded(False)
         Try
             f._server.AddPlayer(_clientid, New Player With {.Name = "P1"})
             f._server.AddGroup(_clientid, New Group With {.Name = "G1"})
@@ -191,7 +191,7 @@ Public Class NotificationTests
 
     <Fact>
     Public Sub PolledAddChangeAndDeleteReachTheWindowOnTheTimerTick()
-        Dim f As frmMain = LoadedPassive()
+        Dim f As frmMain = Loaded(False)
         SetField(f, "_canconnect", True)
         Try
             f._server.AddTicker(_clientid, New Ticker With {.Name = "T1"})
@@ -233,18 +233,6 @@ Public Class NotificationTests
 
     Private Shared Function Texts(nodes As TreeNodeCollection) As String()
         Return nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
-    End Function
-
-    ''' <summary>
-    ''' Loaded(False) ends up active: frmMain_Load sets ServerActiveConnection from the config file
-    ''' (under the test runner the default, "1"). So the window registers again, passive.
-    ''' </summary>
-    Private Shared Function LoadedPassive() As frmMain
-        Dim f As frmMain = Loaded(False)
-        f._server.Disconnect(_clientid)
-        ServerActiveConnection = False
-        Invoke(f, "ConnectServer")
-        Return f
     End Function
 End Class
 

@@ -13,11 +13,12 @@ Public Module Harness
     Public Function Connected(Optional active As Boolean = True) As frmMain
         If Not _started Then ServerHost.Start(Port) : _started = True
         ServerHost.Reset()
-        ServerComputerName = "localhost" : ServerPortNumber = Port
-        ServerPublicMachineName = "localhost" : ServerActiveConnection = active
         Dim f As New frmMain
         SetField(f, "_canconnect", False)
         f.Show()
+        ' After Load, which reads the config file (under the test runner, argument 0 is no config).
+        ServerComputerName = "localhost" : ServerPortNumber = Port
+        ServerPublicMachineName = "localhost" : ServerActiveConnection = active
         Invoke(f, "ConnectServer")
         Return f
     End Function
