@@ -191,6 +191,16 @@ Public Class OpenServerFileDialogue
         End Get
     End Property
 
+    ''' <summary>
+    ''' ShowDialog ends by destroying the handles, and Mono's tree then forgets its selected node;
+    ''' selecting it again once the handle is gone keeps it for SelectedFileName and SelectedFolder.
+    ''' </summary>
+    Protected Overrides Sub DestroyHandle()
+        Dim node As TreeNode = TreeView1.SelectedNode
+        MyBase.DestroyHandle()
+        TreeView1.SelectedNode = node
+    End Sub
+
     Private Sub TreeView1_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TreeView1.NodeMouseDoubleClick
         ' Only childless nodes are loaded, so an expanded folder is never filled twice. An empty
         ' folder is queried again on each double-click.

@@ -465,6 +465,7 @@ Public Class PlaylistDetails
         ' Empties the list and the keyed properties together, so no stale keys are left.
         _itemproperties.Clear()
         Me.SetControls()
+        RaiseEvent Changed()
     End Sub
 
     Private Sub ContextMenuStripFiles_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStripFiles.Opening

@@ -153,7 +153,7 @@ Class FilteredFileNameEditor
                     "Microsoft PowerPoint presentations|*.ppt;*.pps;*.pptx;*.ppsx;*.pptm|" & _
                     "Video files|*.avi;*.wmv;*.mpeg;*.asf;*.wmd;*.mpg;*.divx;*.vob;*asx;*.wax;*.m3u;*.wvx;*.wmx;*.mid;*.m1v;*.mpa;*.mpe;*.ifo;*.asf;*.wm|" & _
                     "All Files|*.*"
-        ElseIf oItem.PlaylistProperties.Type = PlaylistType.Multimedia Then
+        ElseIf oItem.PlaylistProperties.Type = PlaylistType.Audio Then
             oForm.Filter = "Music files|*.mp2;*.mp3;*.mp4;*.wav;*.wma|" & _
                     "All Files|*.*"
         End If
