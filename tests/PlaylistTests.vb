@@ -3,6 +3,7 @@ Imports System.Reflection
 Imports ValneRio.iPoint.Server
 
 Public Class PlaylistTests
+    Inherits PlaylistTestBase
     <Fact>
     Public Sub NewPlaylistAddServerFileSaveDelete()
         Dim dir As String = TempFolder("clip.mp4", "notes.txt")
@@ -51,7 +52,7 @@ Public Class PlaylistTests
             d.ListBoxItems.SelectedIndex = 2
             d.btnRemove.PerformClick()
             Assert.Equal({"b", "a"}, d.ListBoxItems.Items.Cast(Of String))
-            Assert.Equal({"b", "a"}, d.PlaylistItems.Cast(Of PlaylistItem).Select(Function(x) x.FileName & "").Select(Function(x) x))
+            Assert.Equal({"b", "a"}, d.PlaylistItems.Cast(Of PlaylistItem).Select(Function(x) x.FileName))
             Assert.Equal({"Item b", "Item a"}, d.PlaylistItems.Cast(Of PlaylistItem).Select(Function(x) x.Description))
             Assert.Equal({1, 2}, d.PlaylistItems.Cast(Of PlaylistItem).Select(Function(x) x.Sequence))
             Assert.Equal(1, d.ListBoxItems.SelectedIndex)
@@ -92,8 +93,7 @@ Public Class PlaylistTests
 
             AnswerMessage(DialogResult.Yes)
             selection.SetValue(f.PropertyGrid1.SelectedObject, PlaylistSelection.Folder)
-            Dim now As PlaylistDetails = tab.Controls.OfType(Of PlaylistDetails).Last
-            Assert.Equal(0, now.ListBoxItems.Items.Count)
+            Assert.Equal(0, d.ListBoxItems.Items.Count)
             Assert.True(tab.Modified)
             Assert.Equal(PlaylistSelection.Folder, tab.Playlist.Selection)
         Finally
@@ -137,6 +137,7 @@ Public Class PlaylistTests
 End Class
 
 Public Class TickerTests
+    Inherits PlaylistTestBase
     <Fact>
     Public Sub NewTickerEditTextAndDatabaseSaveDelete()
         Dim f As frmMain = Ready()
@@ -158,7 +159,7 @@ Public Class TickerTests
                                              d.Controls.OfType(Of TextBox).Single.Text = "Provider=Test;Data Source=news.db"
                                              d.AcceptButton.PerformClick()
                                          End Sub)
-            EditInGrid(f.PropertyGrid1, "Database")
+            EditInGrid(f.PropertyGrid1, "Database connection")
             Assert.True(tab.Modified)
             f.DropDownCommandSave.PerformClick()
 
@@ -177,6 +178,62 @@ Public Class TickerTests
     End Sub
 
     <Fact>
+    Public Sub EveryGridEditReachesTheSavedTicker()
+        Dim f As frmMain = Ready()
+        Try
+            Dim tab As TickerTabNoPreview = OpenTicker(f)
+            Dim p As Object = f.PropertyGrid1.SelectedObject
+            Dim values As New Dictionary(Of String, Object) From {
+                {"Name", "News"}, {"Description", "Lobby"}, {"Mode", TickerDisplayMode.Database},
+                {"Text", New TickerProperties.MultiLineString("Hello")}, {"Database", "Provider=Test"},
+                {"DataObject", "Items"}, {"DataField", "Title"}, {"RecordSeparator", " | "}, {"RefreshRate", 30.0},
+                {"Font", "Serif"}, {"FontColor", Color.Yellow}, {"BackColor", Color.Navy},
+                {"Location", TickerLocation.Top}, {"Size", 24}, {"Direction", TickerDirection.RightToLeft}, {"Speed", 55}}
+            For Each v In values
+                TypeDescriptor.GetProperties(p)(v.Key).SetValue(p, v.Value)
+            Next
+            Dim texts = AnswerMessage(DialogResult.OK)
+            TypeDescriptor.GetProperties(p)("Speed").SetValue(p, 101)
+            Assert.Single(texts)
+
+            Dim t As Ticker = tab.Ticker
+            For Each v In values
+                Dim expected As Object = If(TypeOf v.Value Is TickerProperties.MultiLineString, CType(v.Value, TickerProperties.MultiLineString).Value, v.Value)
+                Assert.Equal(expected, GetType(Ticker).GetProperty(v.Key).GetValue(t))
+            Next
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseObjectListIsEmptyWithoutProvider()
+        Dim f As frmMain = Ready()
+        Try
+            OpenTicker(f)
+            For Each label As String In {"Database object", "Database column"}
+                Dim item As GridItem = FindInGrid(f.PropertyGrid1, label)
+                item.Select()
+                Pump()
+                Dim values As ICollection = GetProperty(item, "AcceptedValues")
+                Assert.True(values Is Nothing OrElse values.Count = 0)
+            Next
+            GC.Collect() : GC.WaitForPendingFinalizers()
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
+    ''' <summary>Makes a ticker on the server and opens it from the tree.</summary>
+    Private Function OpenTicker(f As frmMain) As TickerTabNoPreview
+        f._server.AddTicker(_clientid, New Ticker With {.Name = "T", .Text = "", .Speed = 30, .Database = "Provider=Test", .DataObject = "News"})
+        Assert.True(WaitFor(Function() f.tvTickers.Nodes.Count = 1))
+        f.tvTickers.SelectedNode = f.tvTickers.Nodes(0)
+        f.ToolStripTickersOpen.PerformClick()
+        Return f.TabControlMain.SelectedTab
+    End Function
+
+    <Fact>
     Public Sub OneLineTextAndFixedTickerText()
         Assert.Equal("a b c d", OneLineText("a" & vbCrLf & "b" & vbCr & "c" & vbLf & "d"))
         Assert.Equal("Open today", GetFixedTickerText("Open today"))
@@ -184,12 +241,13 @@ Public Class TickerTests
     End Sub
 End Class
 
-Public Module PlaylistTestHelpers
+''' <summary>What the playlist and ticker tests share.</summary>
+Public MustInherit Class PlaylistTestBase
     ''' <summary>
     ''' Loaded, then the SetControls that the connection timer runs after loading, with the shipped
     ''' config (PreviewTicker 0) and the one-time "modified" warnings off.
     ''' </summary>
-    Public Function Ready() As frmMain
+    Protected Shared Function Ready() As frmMain
         Dim f As frmMain = Loaded()
         Invoke(f, "SetControls")
         _configfile = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ValneRioiPoint.xml")
@@ -198,7 +256,7 @@ Public Module PlaylistTestHelpers
     End Function
 
     ''' <summary>Closes the window with the warnings on again, as closing stores them, and no tab left to save.</summary>
-    Public Sub Done(f As frmMain)
+    Protected Shared Sub Done(f As frmMain)
         _ShowWarningPlaylistModified = True : _ShowWarningTickerModified = True
         For Each tab As TabPage In f.TabControlMain.TabPages
             If TypeOf tab Is PlaylistTab OrElse TypeOf tab Is TickerTabNoPreview Then CObj(tab).Modified = False
@@ -206,7 +264,7 @@ Public Module PlaylistTestHelpers
         f.Close()
     End Sub
 
-    Public Function TempFolder(ParamArray files As String()) As String
+    Protected Shared Function TempFolder(ParamArray files As String()) As String
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "p7-" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(dir)
         For Each name As String In files
@@ -216,14 +274,21 @@ Public Module PlaylistTestHelpers
     End Function
 
     ''' <summary>Clicks the "..." button of the grid row with this label, as a user does.</summary>
-    Public Sub EditInGrid(grid As PropertyGrid, label As String)
-        Dim root As GridItem = grid.SelectedGridItem
-        Do While root.Parent IsNot Nothing : root = root.Parent : Loop
-        Dim item As GridItem = Find(root, label)
-        Invoke(item, "EditValue", GetField(grid, "property_grid_view"))
+    Protected Shared Sub EditInGrid(grid As PropertyGrid, label As String)
+        Invoke(FindInGrid(grid, label), "EditValue", GetField(grid, "property_grid_view"))
     End Sub
 
-    Private Function Find(item As GridItem, label As String) As GridItem
+    Protected Shared Function FindInGrid(grid As PropertyGrid, label As String) As GridItem
+        Dim root As GridItem = grid.SelectedGridItem
+        Do While root.Parent IsNot Nothing : root = root.Parent : Loop
+        Return Find(root, label)
+    End Function
+
+    Protected Shared Function GetProperty(target As Object, name As String) As Object
+        Return target.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(target)
+    End Function
+
+    Private Shared Function Find(item As GridItem, label As String) As GridItem
         If item.Label = label AndAlso item.GridItemType = GridItemType.Property Then Return item
         For Each child As GridItem In item.GridItems
             Dim found As GridItem = Find(child, label)
@@ -233,7 +298,7 @@ Public Module PlaylistTestHelpers
     End Function
 
     ''' <summary>Like Harness.Answer, for a dialog known only by its type name.</summary>
-    Public Sub AnswerForm(typeName As String, answer As Action(Of Form))
+    Protected Shared Sub AnswerForm(typeName As String, answer As Action(Of Form))
         Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
                                  Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType.Name = typeName)
@@ -245,14 +310,14 @@ Public Module PlaylistTestHelpers
     End Sub
 
     ''' <summary>Cancels the next file dialog and collects the filter names it offered.</summary>
-    Public Sub AnswerFileDialog(filters As List(Of String))
+    Protected Shared Sub AnswerFileDialog(filters As List(Of String))
         AnswerForm("DialogForm", Sub(dlg)
                                      filters.AddRange(All(dlg).OfType(Of ComboBox).SelectMany(Function(c) c.Items.Cast(Of Object).Select(Function(x) x.ToString)))
                                      dlg.DialogResult = DialogResult.Cancel
                                  End Sub)
     End Sub
 
-    Private Function All(c As Control) As IEnumerable(Of Control)
+    Private Shared Function All(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
     End Function
-End Module
+End Class

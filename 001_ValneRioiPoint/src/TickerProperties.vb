@@ -128,10 +128,13 @@ Public Class TickerProperties
 
 #Region "Database .."
     '---------------------------------------ADO DATABASE-----------------------
+    ' Its label differs from its category: Mono's property grid files a category under the row of
+    ' the same name, and the whole Database category then goes missing.
     <Editor(GetType(databaseEditor), GetType(UITypeEditor))> _
      <Category("Database")> _
      <Browsable(True)> _
      <[ReadOnly](False)> _
+     <DisplayName("Database connection")> _
      <Bindable(False)> _
      <DefaultValue("")> _
      <DesignOnly(False)> _
@@ -676,6 +679,9 @@ Public Class TickerProperties
             ' context.Instance is late-bound, so _database must stay a public field with this
             ' name.
             On Error Resume Next
+            ' Mono has no OLE DB: each OleDb object it makes throws again when finalized, which ends
+            ' the program, so there no list is offered.
+            If System.Type.GetType("Mono.Runtime") IsNot Nothing Then Exit Function
             Static dwn As String = ""
             Dim conn As System.Data.OleDb.OleDbConnection
             Dim dt As DataTable
@@ -763,6 +769,8 @@ Public Class TickerProperties
             If context.Instance._dataobject = "" Then
                 Exit Function
             End If
+            ' No OLE DB on Mono, as in DataObjectList.
+            If System.Type.GetType("Mono.Runtime") IsNot Nothing Then Exit Function
             Dim conn As System.Data.OleDb.OleDbConnection
             Dim i As Integer
 
