@@ -28,12 +28,16 @@ Partial Public Class GroupDetails
         End Get
         Set(ByVal value As Collection)
             _players = value
+            ' Ticks of players still listed are kept, so a new list does not clear the members.
+            Dim ticked As New ArrayList(CheckedListBoxPlayers.CheckedItems)
             CheckedListBoxPlayers.Items.Clear()
             ' Only names are listed, and the list is sorted, so item indices do not match the
             ' collection order. A Nothing collection throws here.
+            BeginLoad()
             For Each Player As Player In _players
-                CheckedListBoxPlayers.Items.Add(Player.Name)
+                CheckedListBoxPlayers.Items.Add(Player.Name, ticked.Contains(Player.Name))
             Next
+            EndLoad()
         End Set
     End Property
 

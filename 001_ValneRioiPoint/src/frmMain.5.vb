@@ -722,6 +722,9 @@ Partial Public Class frmMain
 
             Next
 
+            ' The connection tick set the controls before this queued load ran.
+            SetControls()
+
         Catch ex As Exception
 
             ' Reported but not rethrown, so the queued groups, playlists and tickers still load.
@@ -822,9 +825,11 @@ Partial Public Class frmMain
                         .Playlists = _server.Playlists(_clientid)
                         .Tickers = _server.Tickers(_clientid)
                         .PlayerName = a.Value.Name
+                        .DisplayAs = SetDisplayName(My.Settings.DisplayPlayerNameAs, a.Value.Name, If(a.Value.Description, ""))
                         .ParentObject = Me
                         .Width = 80 * (_ToolStripMenuItemSize + 1)
                         .Height = 60 * (_ToolStripMenuItemSize + 1)
+                        .Loaded = True
                     End With
                     .Controls.Add(l)
 
@@ -897,10 +902,13 @@ Partial Public Class frmMain
                     .Server = _server
                     .Player = a.Value
                     .Playlists = _server.Playlists(_clientid)
+                    .Tickers = _server.Tickers(_clientid)
                     .PlayerName = a.Value.Name
+                    .DisplayAs = SetDisplayName(My.Settings.DisplayPlayerNameAs, a.Value.Name, If(a.Value.Description, ""))
                     .ParentObject = Me
                     .Width = 80 * (_ToolStripMenuItemSize + 1)
                     .Height = 60 * (_ToolStripMenuItemSize + 1)
+                    .Loaded = True
                     If a.IsAlive Then .Alive()
 
                 End With

@@ -90,6 +90,7 @@ Partial Public Class frmMain
                 ' Thumbnails are matched by the DBID held in their Tag.
                 If ctrl.Tag = pe.Value.DBID Then
                     ctrl.PlayerName = pe.Value.Name
+                    ctrl.DisplayAs = SetDisplayName(My.Settings.DisplayPlayerNameAs, pe.Value.Name, pe.Value.Description & "")
                     ctrl.Player = pe.Value
                     Exit For
                 End If

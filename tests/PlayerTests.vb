@@ -1,0 +1,425 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>Players, the player overview, player commands, the activity log and groups (jobs 5-9).</summary>
+Public Class PlayerTests
+
+    ' Job 5: New player (ribbon) → its tab opens with its settings in the grid; edits warn once and
+    ' mark the tab; Save sends EditPlayer and the tree and tile follow the new name; Delete asks and
+    ' removes it.
+    <Fact>
+    Public Sub NewPlayerOpensItsTabThenSaveAndDeleteReachTheServer()
+        Dim f As frmMain = Loaded()
+        Try
+            Answer(Of AddPlayer)(Sub(d)
+                                     d.txtName.Text = "P1"
+                                     d.DialogResult = DialogResult.OK
+                                 End Sub)
+            f.ButtonCommandNewPlayer.PerformClick()
+            Assert.True(WaitFor(Function() TypeOf f.TabControlMain.SelectedTab Is PlayerTab))
+            Dim pt As PlayerTab = f.TabControlMain.SelectedTab
+            Dim grid As PlayerProperties = f.PropertyGrid1.SelectedObject
+            Assert.Equal("P1", grid.Name)
+
+            Dim warnings As Integer = 0
+            Answer(Of frmWarningPlayerModified)(Sub(d)
+                                                    warnings += 1
+                                                    d.DialogResult = DialogResult.OK
+                                                End Sub)
+            grid.Description = "Hall"
+            grid.Name = "P9"
+            Assert.Equal(1, warnings)
+            Assert.Equal("Player P1 *", pt.Text)
+            f.DropDownCommandSave.PerformClick()
+            Assert.Equal("Hall", Stored(f, "P9").Description)
+            Assert.Equal("Player P9", pt.Text)
+            Assert.True(WaitFor(Function() f.tvPlayers.Nodes(0).Text = "P9" AndAlso Tile(f, "P9").DisplayAs = "P9"))
+
+            f.tvPlayers.SelectedNode = f.tvPlayers.Nodes(0)
+            Dim question = AnswerMessage(DialogResult.Yes)
+            f.ToolStripPlayersDelete.PerformClick()
+            Assert.Equal("Are you sure to delete player P9?", question(0))
+            Assert.True(WaitFor(Function() f.tvPlayers.Nodes.Count = 0 AndAlso f.TabControlMain.TabPages.Count = 1))
+            Assert.Equal(0, f._server.Players(_clientid).Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job 6: a tile per player (a player added while running takes the tile path outside
+    ' PopulatePlayers), live on an alive signal, the stand-in's thumbnail on tile and tab, sound
+    ' button and volume bar saved, size from the menu.
+    <Fact>
+    Public Sub OverviewTileShowsThePlayerLiveWithItsThumbnailAndSavesSound()
+        Dim f As frmMain = Loaded()
+        Try
+            Dim tile As PlayerThumbnail = NewPlayer(f, "P1")
+            Assert.Equal("P1", tile.DisplayAs)
+            ServerHost.Execute("alive P1")
+            Assert.True(WaitFor(Function() tile.IsAlive))
+            Assert.Equal(Color.Green, tile.lblComputerName.ForeColor)
+
+            Invoke(tile, "OnDoubleClick", EventArgs.Empty)
+            Dim pt As PlayerTab = f.TabControlMain.SelectedTab
+            ServerHost.Execute("thumbnail P1 " & ThumbnailFile())
+            Assert.True(WaitFor(Function() tile.pbThumbnail.Image IsNot Nothing AndAlso Details(Of PlayerDetails)(pt).PictureBoxThumbnail.Image IsNot Nothing), "thumbnail")
+
+            Invoke(tile.pbSoundEnabled, "OnClick", EventArgs.Empty)
+            Assert.True(WaitFor(Function() Not Stored(f, "P1").SoundEnabled), "sound")
+            Pump()
+            tile.tbVolume.Value = 40
+            Assert.True(WaitFor(Function() Stored(f, "P1").SoundVolume = 40))
+
+            f.ToolStripMenuItemSize3x.PerformClick()
+            Assert.Equal(New Size(320, 240), tile.Size)
+        Finally
+            f.ThumbnailSize = 1
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job 7: each command from the tree menu, the tile menu and the tab menu reaches the stand-in
+    ' for that player, which reports it in the server output.
+    <Fact>
+    Public Sub PlayerCommandsFromTreeTileAndTabReachTheServer()
+        Dim f As frmMain = Loaded()
+        Try
+            Dim tile As PlayerThumbnail = NewPlayer(f, "P1", folderSynchronization:=True)
+            ServerHost.Execute("alive P1")
+            Assert.True(WaitFor(Function() tile.IsAlive))
+
+            f.tvPlayers.SelectedNode = f.tvPlayers.Nodes(0)
+            AnswerMessage(DialogResult.Yes)
+            f.ToolStripMenuItemPlayersReboot.PerformClick()
+            AnswerMessage(DialogResult.Yes)
+            f.ToolStripMenuItemPlayersShutdown.PerformClick()
+
+            OpenMenu(tile.ContextMenuStrip1, tile)
+            AnswerMessage(DialogResult.Yes)
+            tile.RestartSoftwareToolStripMenuItem.PerformClick()
+            OpenMenu(tile.ContextMenuStrip1, tile)
+            tile.StartViewerToolStripMenuItem.PerformClick()
+
+            f.ToolStripPlayersOpen.PerformClick()
+            ServerHost.Execute("alive P1")
+            Dim pd As PlayerDetails = Details(Of PlayerDetails)(f.TabControlMain.SelectedTab)
+            Assert.True(WaitFor(Function() pd.IsAlive))
+            OpenMenu(pd.ContextMenuStripMain, pd)
+            pd.ContextMenuStripMainStopViewer.PerformClick()
+            OpenMenu(pd.ContextMenuStripMain, pd)
+            pd.ContextMenuStripMainSynchronizeFolder.PerformClick()
+
+            For Each sent In {"Reboot", "Shutdown", "Restart of the software", "Start viewer", "Stop viewer", "Synchronize folder"}
+                Assert.True(WaitFor(Function() f.OutputServerApplication.TextBox1.Text.Contains(sent & " sent to player P1.")), sent)
+            Next
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job 8: "View activity" opens the player's log tab (once) and that player's log lines show in it.
+    <Fact>
+    Public Sub ViewActivityShowsThatPlayersLogLines()
+        Dim f As frmMain = Loaded()
+        Try
+            Dim tile As PlayerThumbnail = NewPlayer(f, "P1")
+            NewPlayer(f, "P2")
+            Dim outputs As Integer = f.TabControlOutputs.TabPages.Count
+            tile.LoggingToolStripMenuItem.PerformClick()
+            tile.LoggingToolStripMenuItem.PerformClick()
+            Assert.Equal(outputs + 1, f.TabControlOutputs.TabPages.Count)
+            Assert.Equal("P1", f.TabControlOutputs.SelectedTab.Text)
+
+            ServerHost.Execute("log P2 Information other player")
+            ServerHost.Execute("log P1 Warning disk almost full")
+            Dim log As OutputWindow = f.TabControlOutputs.SelectedTab.Controls(0)
+            Assert.True(WaitFor(Function() log.TextBox1.Text.Contains("disk almost full")))
+            Assert.DoesNotContain("other player", log.TextBox1.Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job 9: New group → its tab lists all players; ticking and renaming mark it; Save sends
+    ' EditGroup and SaveGroupPlayers; Delete removes it.
+    <Fact>
+    Public Sub NewGroupTicksMembersSavesAndDeletes()
+        Dim f As frmMain = Loaded()
+        Try
+            NewPlayer(f, "P1")
+            NewPlayer(f, "P2")
+            Answer(Of AddGroup)(Sub(d)
+                                    d.txtName.Text = "G1"
+                                    d.DialogResult = DialogResult.OK
+                                End Sub)
+            f.ButtonCommandNewGroup.PerformClick()
+            Assert.True(WaitFor(Function() TypeOf f.TabControlMain.SelectedTab Is GroupTab))
+            Dim gt As GroupTab = f.TabControlMain.SelectedTab
+            Dim list As CheckedListBox = Details(Of GroupDetails)(gt).CheckedListBoxPlayers
+            Assert.Equal({"P1", "P2"}, list.Items.Cast(Of String))
+
+            list.SetItemChecked(1, True)
+            CType(f.PropertyGrid1.SelectedObject, GroupProperties).Name = "G2"
+            Assert.Equal("Group G1 *", gt.Text)
+            f.DropDownCommandSave.PerformClick()
+            Dim g As IServer.Group = f._server.Groups(_clientid)(1)
+            Assert.Equal("G2", g.Name)
+            Assert.Equal({"P2"}, f._server.GroupPlayers(_clientid, g.DBID).Cast(Of IServer.GroupPlayer).Select(Function(x) x.Player))
+            Assert.False(gt.Modified)
+
+            f.tvPlayers.SelectedNode = f.tvPlayers.Nodes.Cast(Of TreeNode).First(Function(n) TypeOf n.Tag Is IServer.Group)
+            AnswerMessage(DialogResult.Yes)
+            f.ToolStripPlayersDelete.PerformClick()
+            Assert.True(WaitFor(Function() f.tvPlayers.Nodes.Count = 2 AndAlso f.TabControlMain.TabPages.Count = 1))
+            Assert.Equal(0, f._server.Groups(_clientid).Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' PlayerProperties: the run-once time is shown as the hour text and read back as seconds after
+    ' midnight.
+    <Fact>
+    Public Sub SynchronizeTimeConvertsBetweenSecondsAndHourText()
+        Dim props As New PlayerProperties(New IServer.Player With {.SynchronizeAt = 7 * 3600})
+        Assert.Equal("07:00:00", props.Time)
+        Assert.Equal(24, New PlayerProperties.TimeList().GetStandardValues(Nothing).Count)
+        props.Time = "23:00:00"
+        Assert.Equal(23 * 3600, props.TimeStringToNumeric)
+    End Sub
+
+    ' PlayerTab.Player copies the grid's values back into the player (enums as numbers, the time as
+    ' seconds) and keeps sound settings written by a tile.
+    <Fact>
+    Public Sub PlayerTabCopiesGridValuesBackIntoThePlayer()
+        Dim f As frmMain = Loaded()
+        Try
+            NewPlayer(f, "P1")
+            f.tvPlayers.SelectedNode = f.tvPlayers.Nodes(0)
+            f.ToolStripPlayersOpen.PerformClick()
+            Dim pt As PlayerTab = f.TabControlMain.SelectedTab
+            _ShowWarningPlayerModified = False
+            With pt._properties
+                .Name = "P9"
+                .ScreenCapture = CType(1, IServer.PlayerScreenCapture)
+                .Enabled = True
+                .Time = "05:00:00"
+                .Password = "secret"
+                .BackColor = Color.Navy
+                .PlaylistSignalWait = 250
+            End With
+            pt.InternalUpdate_SoundVolume = 30
+            Dim p As IServer.Player = pt.Player
+            Assert.Equal({"P9", "1", "True", "18000", "secret", "Navy", "250", "30"},
+                         {p.Name, CStr(p.MonitorScreenCapture), CStr(p.FolderSynchronization), CStr(p.SynchronizeAt), p.FTPPassword, p.BackColor.Name, CStr(p.PlaylistSignalWait), CStr(p.SoundVolume)})
+            pt.Modified = False
+        Finally
+            _ShowWarningPlayerModified = True
+            f.Close()
+        End Try
+    End Sub
+
+    ' The modified warning comes once per tab, and not at all once "Do not show again" is ticked.
+    <Fact>
+    Public Sub ModifiedWarningShowsOncePerTabUntilTurnedOff()
+        Dim f As frmMain = Loaded()
+        Try
+            NewPlayer(f, "P1")
+            NewPlayer(f, "P2")
+            Dim warnings As Integer = 0
+            Dim count As Action(Of frmWarningPlayerModified) = Sub(d)
+                                                                   warnings += 1
+                                                                   d.chbDoNotShow.Checked = True
+                                                                   d.DialogResult = DialogResult.OK
+                                                               End Sub
+            f.OpenPlayerInfo("P1")
+            Dim first As PlayerTab = f.TabControlMain.SelectedTab
+            Answer(count)
+            first._properties.Description = "a"
+            first._properties.Description = "b"
+            f.OpenPlayerInfo("P2")
+            Dim second As PlayerTab = f.TabControlMain.SelectedTab
+            Answer(count)
+            second._properties.Description = "c"
+            Pump(200)
+            Assert.Equal(1, warnings)
+            Assert.False(_ShowWarningPlayerModified)
+            first.Modified = False : second.Modified = False
+        Finally
+            _ShowWarningPlayerModified = True
+            f.Close()
+        End Try
+    End Sub
+
+    ' Liveness: a tile turns dead once the dead-after time plus a second passes without a signal
+    ' (and says so), and comes back on the next signal; a tab is alive while its last signal is
+    ' within the send interval plus the dead-after time.
+    <Fact>
+    Public Sub TileAndTabFollowTheirLivenessDeadlines()
+        Dim f As frmMain = Loaded()
+        Try
+            Dim tile As PlayerThumbnail = NewPlayer(f, "P1")
+            _PlayerDeadAfter = 0
+            ServerHost.Execute("alive P1")
+            Assert.True(WaitFor(Function() tile.IsAlive))
+            Assert.True(WaitFor(Function() Not tile.IsAlive, 5))
+            Assert.Equal(Color.Red, tile.lblComputerName.ForeColor)
+            Assert.Contains("Communication with player P1 is dead.", f.OutputWindowApplication.TextBox1.Text)
+            ServerHost.Execute("alive P1")
+            Assert.True(WaitFor(Function() f.OutputWindowApplication.TextBox1.Text.Contains("Communication with player P1 re-established.")))
+
+            _PlayerDeadAfter = 60
+            f.OpenPlayerInfo("P1")
+            Dim pt As PlayerTab = f.TabControlMain.SelectedTab
+            pt.AliveTimestamp = Date.UtcNow.AddSeconds(-(_PlayerSendAliveInterval + _PlayerDeadAfter + 1))
+            Assert.False(Details(Of PlayerDetails)(pt).IsAlive)
+            pt.AliveTimestamp = Date.UtcNow.AddSeconds(-(_PlayerSendAliveInterval + _PlayerDeadAfter - 5))
+            Assert.True(Details(Of PlayerDetails)(pt).IsAlive)
+        Finally
+            _PlayerDeadAfter = 60
+            f.Close()
+        End Try
+    End Sub
+
+    ' Special actions are offered only while the player is alive; synchronise folder only when the
+    ' player has folder synchronisation.
+    <Fact>
+    Public Sub SpecialActionsAreOfferedOnlyWhileThePlayerIsAlive()
+        Dim f As frmMain = Loaded()
+        Try
+            Dim tile As PlayerThumbnail = NewPlayer(f, "P1")
+            OpenMenu(tile.ContextMenuStrip1, tile)
+            Assert.False(tile.RebootToolStripMenuItem.Enabled)
+            ServerHost.Execute("alive P1")
+            Assert.True(WaitFor(Function() tile.IsAlive))
+            OpenMenu(tile.ContextMenuStrip1, tile)
+            Assert.True(tile.RebootToolStripMenuItem.Enabled)
+            Assert.False(tile.SynchronizeFolderToolStripMenuItem.Enabled)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' "Display as": name, description (or the name without one), "name (description)" and
+    ' "description (name)", in the tree and on the tiles.
+    <Fact>
+    Public Sub DisplayAsNamesTreeNodesAndTiles()
+        Dim f As frmMain = Loaded()
+        Try
+            NewPlayer(f, "P1", "Hall")
+            NewPlayer(f, "P2")
+            Dim modes As New Dictionary(Of ToolStripMenuItem, String) From {
+                {f.ToolStripMenuItemDisplayAsComputerDescription, "Hall|P2"},
+                {f.ToolStripMenuItemDisplayAsComputerNameAndDescription, "P1 (Hall)|P2"},
+                {f.ToolStripMenuItemDisplayAsDescriptionAndComputername, "Hall (P1)|P2"},
+                {f.ToolStripMenuItemDisplayAsComputerName, "P1|P2"}}
+            For Each m In modes
+                m.Key.PerformClick()
+                Pump()
+                Assert.Equal(m.Value, String.Join("|", f.tvPlayers.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text)))
+                Assert.Equal(m.Value, String.Join("|", f.FlowLayoutPanel1.Controls.Cast(Of PlayerThumbnail).Select(Function(t) t.DisplayAs)))
+            Next
+        Finally
+            Global.ValneRio.iPoint.My.MySettings.Default.DisplayPlayerNameAs = DisplayPlayerNameAs.ComputerName
+            f.Close()
+        End Try
+    End Sub
+
+    ' Active players only keeps the live tiles and adds a tile on a signal; All players and Refresh
+    ' rebuild every tile with its name.
+    <Fact>
+    Public Sub ActiveOnlyShowsLivePlayersAndRefreshRebuildsAllTiles()
+        Dim f As frmMain = Loaded()
+        Try
+            NewPlayer(f, "P1")
+            NewPlayer(f, "P2")
+            ServerHost.Execute("alive P1")
+            Assert.True(WaitFor(Function() Tile(f, "P1").IsAlive))
+            f.ActivePlayersOnlyToolStripMenuItem.PerformClick()
+            Assert.Equal({"P1"}, Tiles(f))
+            ServerHost.Execute("alive P2")
+            Assert.True(WaitFor(Function() Tiles(f).Length = 2))
+            f.AllPlayersToolStripMenuItem.PerformClick()
+            f.ToolStripMenuItem3.PerformClick()
+            Assert.True(WaitFor(Function() Tiles(f).Length = 2))
+            Assert.Equal({"P1", "P2"}, f.FlowLayoutPanel1.Controls.Cast(Of PlayerThumbnail).Select(Function(t) t.DisplayAs).OrderBy(Function(s) s))
+        Finally
+            f.ShowPlayers = frmMain.ShowPlayersMode.ShowAll
+            f.Close()
+        End Try
+    End Sub
+
+    ' Group member lists: members are ticked on opening, ticks survive a player being added, and
+    ' Save sends exactly the ticked names.
+    <Fact>
+    Public Sub GroupTicksMembersAndKeepsTicksWhenAPlayerIsAdded()
+        Dim f As frmMain = Loaded()
+        Try
+            NewPlayer(f, "P1")
+            NewPlayer(f, "P2")
+            f._server.AddGroup(_clientid, New IServer.Group With {.Name = "G1"})
+            Assert.True(WaitFor(Function() f.tvPlayers.Nodes.Count = 3))
+            Dim g As IServer.Group = f._server.Groups(_clientid)(1)
+            Dim members As New Collection From {"P1"}
+            f._server.SaveGroupPlayers(_clientid, g, members)
+
+            f.tvPlayers.SelectedNode = f.tvPlayers.Nodes.Cast(Of TreeNode).First(Function(n) TypeOf n.Tag Is IServer.Group)
+            f.ToolStripPlayersOpen.PerformClick()
+            Dim gt As GroupTab = f.TabControlMain.SelectedTab
+            Dim list As CheckedListBox = Details(Of GroupDetails)(gt).CheckedListBoxPlayers
+            Assert.Equal({"P1"}, list.CheckedItems.Cast(Of String))
+            Assert.False(gt.Modified)
+
+            list.SetItemChecked(1, True)
+            NewPlayer(f, "P0")
+            Assert.True(WaitFor(Function() list.Items.Count = 3))
+            Assert.Equal({"P1", "P2"}, list.CheckedItems.Cast(Of String))
+            gt.Save()
+            Assert.Equal({"P1", "P2"}, f._server.GroupPlayers(_clientid, g.DBID).Cast(Of IServer.GroupPlayer).Select(Function(x) x.Player).OrderBy(Function(s) s))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' --- helpers ---
+
+    ''' <summary>Adds a player on the server and waits for its tile.</summary>
+    Private Shared Function NewPlayer(f As frmMain, name As String, Optional description As String = Nothing, Optional folderSynchronization As Boolean = False) As PlayerThumbnail
+        f._server.AddPlayer(_clientid, New IServer.Player With {.Name = name, .Description = description, .FolderSynchronization = folderSynchronization, .SoundEnabled = True, .SoundVolume = 100})
+        Assert.True(WaitFor(Function() f.FlowLayoutPanel1.Controls.Cast(Of PlayerThumbnail).Any(Function(t) t.PlayerName = name)))
+        Return Tile(f, name)
+    End Function
+
+    Private Shared Function Tile(f As frmMain, name As String) As PlayerThumbnail
+        Return f.FlowLayoutPanel1.Controls.Cast(Of PlayerThumbnail).First(Function(t) t.PlayerName = name)
+    End Function
+
+    Private Shared Function Tiles(f As frmMain) As String()
+        Return f.FlowLayoutPanel1.Controls.Cast(Of PlayerThumbnail).Select(Function(t) t.PlayerName).OrderBy(Function(s) s).ToArray
+    End Function
+
+    ''' <summary>The player as the server stand-in keeps it.</summary>
+    Private Shared Function Stored(f As frmMain, name As String) As IServer.Player
+        Return f._server.Players(_clientid).Cast(Of IServer.Player).First(Function(p) p.Name = name)
+    End Function
+
+    ''' <summary>The details control of a player or group tab (a WithEvents field).</summary>
+    Private Shared Function Details(Of T)(tab As TabPage) As T
+        Return tab.GetType().GetProperty("_details", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(tab)
+    End Function
+
+    ''' <summary>Opens a context menu as a right click does, so its Opening handler sets the items.</summary>
+    Private Shared Sub OpenMenu(menu As ContextMenuStrip, owner As Control)
+        menu.Show(owner, Point.Empty)
+        Pump(50)
+        menu.Close()
+    End Sub
+
+    Private Shared Function ThumbnailFile() As String
+        Dim file As String = Path.Combine(Path.GetTempPath(), "PlayerTests.png")
+        Using b As New Bitmap(40, 30)
+            b.Save(file)
+        End Using
+        Return file
+    End Function
+End Class
