@@ -9,7 +9,7 @@ Public Class PlayerTests
     ' removes it.
     <Fact>
     Public Sub NewPlayerOpensItsTabThenSaveAndDeleteReachTheServer()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             Answer(Of AddPlayer)(Sub(d)
                                      d.txtName.Text = "P1"
@@ -51,7 +51,7 @@ Public Class PlayerTests
     ' button and volume bar saved, size from the menu.
     <Fact>
     Public Sub OverviewTileShowsThePlayerLiveWithItsThumbnailAndSavesSound()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             Dim tile As PlayerThumbnail = NewPlayer(f, "P1")
             Assert.Equal("P1", tile.DisplayAs)
@@ -62,11 +62,11 @@ Public Class PlayerTests
             Invoke(tile, "OnDoubleClick", EventArgs.Empty)
             Dim pt As PlayerTab = f.TabControlMain.SelectedTab
             ServerHost.Execute("thumbnail P1 " & ThumbnailFile())
-            Assert.True(WaitFor(Function() tile.pbThumbnail.Image IsNot Nothing AndAlso Details(Of PlayerDetails)(pt).PictureBoxThumbnail.Image IsNot Nothing), "thumbnail")
+            Assert.True(WaitFor(Function() tile.pbThumbnail.Image IsNot Nothing AndAlso Details(Of PlayerDetails)(pt).PictureBoxThumbnail.Image IsNot Nothing))
 
             Invoke(tile.pbSoundEnabled, "OnClick", EventArgs.Empty)
-            Assert.True(WaitFor(Function() Not Stored(f, "P1").SoundEnabled), "sound")
-            Pump()
+            Assert.True(WaitFor(Function() Not Stored(f, "P1").SoundEnabled))
+            Pump() ' the server's change notice reaches the tile before the drag
             tile.tbVolume.Value = 40
             Assert.True(WaitFor(Function() Stored(f, "P1").SoundVolume = 40))
 
@@ -82,7 +82,7 @@ Public Class PlayerTests
     ' for that player, which reports it in the server output.
     <Fact>
     Public Sub PlayerCommandsFromTreeTileAndTabReachTheServer()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             Dim tile As PlayerThumbnail = NewPlayer(f, "P1", folderSynchronization:=True)
             ServerHost.Execute("alive P1")
@@ -120,7 +120,7 @@ Public Class PlayerTests
     ' Job 8: "View activity" opens the player's log tab (once) and that player's log lines show in it.
     <Fact>
     Public Sub ViewActivityShowsThatPlayersLogLines()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             Dim tile As PlayerThumbnail = NewPlayer(f, "P1")
             NewPlayer(f, "P2")
@@ -144,7 +144,7 @@ Public Class PlayerTests
     ' EditGroup and SaveGroupPlayers; Delete removes it.
     <Fact>
     Public Sub NewGroupTicksMembersSavesAndDeletes()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             NewPlayer(f, "P1")
             NewPlayer(f, "P2")
@@ -192,7 +192,7 @@ Public Class PlayerTests
     ' seconds) and keeps sound settings written by a tile.
     <Fact>
     Public Sub PlayerTabCopiesGridValuesBackIntoThePlayer()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             NewPlayer(f, "P1")
             f.tvPlayers.SelectedNode = f.tvPlayers.Nodes(0)
@@ -222,30 +222,30 @@ Public Class PlayerTests
     ' The modified warning comes once per tab, and not at all once "Do not show again" is ticked.
     <Fact>
     Public Sub ModifiedWarningShowsOncePerTabUntilTurnedOff()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
+        Dim watcher As System.Windows.Forms.Timer = Nothing
         Try
             NewPlayer(f, "P1")
             NewPlayer(f, "P2")
             Dim warnings As Integer = 0
-            Dim count As Action(Of frmWarningPlayerModified) = Sub(d)
-                                                                   warnings += 1
-                                                                   d.chbDoNotShow.Checked = True
-                                                                   d.DialogResult = DialogResult.OK
-                                                               End Sub
+            watcher = AnswerAll(Of frmWarningPlayerModified)(Sub(d)
+                                                                 warnings += 1
+                                                                 d.chbDoNotShow.Checked = True
+                                                                 d.DialogResult = DialogResult.OK
+                                                             End Sub)
             f.OpenPlayerInfo("P1")
             Dim first As PlayerTab = f.TabControlMain.SelectedTab
-            Answer(count)
             first._properties.Description = "a"
             first._properties.Description = "b"
             f.OpenPlayerInfo("P2")
             Dim second As PlayerTab = f.TabControlMain.SelectedTab
-            Answer(count)
             second._properties.Description = "c"
             Pump(200)
             Assert.Equal(1, warnings)
             Assert.False(_ShowWarningPlayerModified)
             first.Modified = False : second.Modified = False
         Finally
+            watcher?.Stop()
             _ShowWarningPlayerModified = True
             f.Close()
         End Try
@@ -256,7 +256,7 @@ Public Class PlayerTests
     ' within the send interval plus the dead-after time.
     <Fact>
     Public Sub TileAndTabFollowTheirLivenessDeadlines()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             Dim tile As PlayerThumbnail = NewPlayer(f, "P1")
             _PlayerDeadAfter = 0
@@ -285,7 +285,7 @@ Public Class PlayerTests
     ' player has folder synchronisation.
     <Fact>
     Public Sub SpecialActionsAreOfferedOnlyWhileThePlayerIsAlive()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             Dim tile As PlayerThumbnail = NewPlayer(f, "P1")
             OpenMenu(tile.ContextMenuStrip1, tile)
@@ -304,7 +304,7 @@ Public Class PlayerTests
     ' "description (name)", in the tree and on the tiles.
     <Fact>
     Public Sub DisplayAsNamesTreeNodesAndTiles()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             NewPlayer(f, "P1", "Hall")
             NewPlayer(f, "P2")
@@ -329,7 +329,7 @@ Public Class PlayerTests
     ' rebuild every tile with its name.
     <Fact>
     Public Sub ActiveOnlyShowsLivePlayersAndRefreshRebuildsAllTiles()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             NewPlayer(f, "P1")
             NewPlayer(f, "P2")
@@ -353,7 +353,7 @@ Public Class PlayerTests
     ' Save sends exactly the ticked names.
     <Fact>
     Public Sub GroupTicksMembersAndKeepsTicksWhenAPlayerIsAdded()
-        Dim f As frmMain = Loaded()
+        Dim f As frmMain = Start()
         Try
             NewPlayer(f, "P1")
             NewPlayer(f, "P2")
@@ -382,6 +382,15 @@ Public Class PlayerTests
     End Sub
 
     ' --- helpers ---
+
+    ''' <summary>Loaded, with the saved view settings (shared by every run on this machine) at their defaults.</summary>
+    Private Shared Function Start() As frmMain
+        Dim f As frmMain = Loaded()
+        f.ShowPlayers = frmMain.ShowPlayersMode.ShowAll
+        Global.ValneRio.iPoint.My.MySettings.Default.DisplayPlayerNameAs = DisplayPlayerNameAs.ComputerName
+        _ShowWarningPlayerModified = True
+        Return f
+    End Function
 
     ''' <summary>Adds a player on the server and waits for its tile.</summary>
     Private Shared Function NewPlayer(f As frmMain, name As String, Optional description As String = Nothing, Optional folderSynchronization As Boolean = False) As PlayerThumbnail
@@ -414,6 +423,20 @@ Public Class PlayerTests
         Pump(50)
         menu.Close()
     End Sub
+
+    ''' <summary>Answers every dialog of type T that opens until the returned timer is stopped.</summary>
+    Private Shared Function AnswerAll(Of T As Form)(answer As Action(Of T)) As System.Windows.Forms.Timer
+        Dim answered As New List(Of Form)
+        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 For Each dlg As T In Application.OpenForms.OfType(Of T)().Where(Function(x) x.Visible AndAlso Not answered.Contains(x)).ToList
+                                     answered.Add(dlg)
+                                     answer(dlg)
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
 
     Private Shared Function ThumbnailFile() As String
         Dim file As String = Path.Combine(Path.GetTempPath(), "PlayerTests.png")
