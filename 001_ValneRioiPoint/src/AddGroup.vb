@@ -1,15 +1,13 @@
 ''' <summary>
-''' Asks for the name of a new group. The caller reads txtName when the dialog returns OK.
+''' Asks for the name of a new group: the new-player dialog with its own captions. The caller reads
+''' txtName when the dialog returns OK.
 ''' </summary>
 Public Class AddGroup
+    Inherits AddPlayer
 
-    Private Sub AddGroup_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        On Error Resume Next
-        Dim IconFilePath As String = Reflection.Assembly.GetExecutingAssembly().Location
-        IconFilePath = System.IO.Path.GetDirectoryName(IconFilePath) & "\icon.ico"
-        If (System.IO.File.Exists(IconFilePath)) Then
-            Me.Icon = New System.Drawing.Icon(IconFilePath)
-        End If
+    Public Sub New()
+        Me.Text = "New group"
+        Me.lblName.Text = "Group name:"
     End Sub
 
 End Class

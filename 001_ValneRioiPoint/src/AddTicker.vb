@@ -1,15 +1,13 @@
 ''' <summary>
-''' Asks for the name of a new ticker. The caller reads txtName when the dialog returns OK.
+''' Asks for the name of a new ticker: the new-player dialog with its own captions. The caller reads
+''' txtName when the dialog returns OK.
 ''' </summary>
 Public Class AddTicker
+    Inherits AddPlayer
 
-    Private Sub AddTicker_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        On Error Resume Next
-        Dim IconFilePath As String = Reflection.Assembly.GetExecutingAssembly().Location
-        IconFilePath = System.IO.Path.GetDirectoryName(IconFilePath) & "\icon.ico"
-        If (System.IO.File.Exists(IconFilePath)) Then
-            Me.Icon = New System.Drawing.Icon(IconFilePath)
-        End If
+    Public Sub New()
+        Me.Text = "New ticker"
+        Me.lblName.Text = "Ticker name:"
     End Sub
 
 End Class

@@ -118,7 +118,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private WithEvents _tmr As System.Timers.Timer
     ''' <summary>
-    ''' Like _tmr, this timer does not run on the UI thread. It sits beside tmrUpdateThumbnails,
+    ''' Unlike _tmr, this timer does not run on the UI thread. It sits beside tmrUpdateThumbnails,
     ''' which does, so code that touches thumbnails has to know which timer is calling it.
     ''' </summary>
     Private WithEvents _tmrThumbnails As System.Timers.Timer
