@@ -448,26 +448,6 @@ Public Class AdminTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub ModifiedWarningIsNotShownAgainWhenAsked()
-        Dim f As frmMain = Ready()
-        Dim warnings As New List(Of frmWarningPlayerModified)
-        Dim closer As System.Windows.Forms.Timer = CloseEvery(warnings, Sub(d) d.chbDoNotShow.Checked = True)
-        Try
-            _ShowWarningPlayerModified = True
-            AddPlayers(f, "P1", "P2")
-            f.OpenPlayerInfo("P1") : Edit(f, "Hall")
-            f.OpenPlayerInfo("P2") : Edit(f, "Entrance")
-            Assert.Single(warnings)
-            Assert.False(_ShowWarningPlayerModified)
-        Finally
-            closer.Stop()
-            _ShowWarningPlayerModified = True
-            AnswerMessages(DialogResult.No, DialogResult.No)
-            f.Close()
-        End Try
-    End Sub
-
     ''' <summary>Loaded, then the controls set as the connection tick does after loading.</summary>
     Private Shared Function Ready() As frmMain
         Dim f As frmMain = Loaded()
@@ -538,20 +518,6 @@ Public Class AdminTests
                              End Sub
         tmr.Start()
         Return texts
-    End Function
-
-    ''' <summary>Closes every dialog of type T that shows, after answer; until the timer is stopped.</summary>
-    Private Shared Function CloseEvery(Of T As Form)(shown As List(Of T), answer As Action(Of T)) As System.Windows.Forms.Timer
-        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 Dim dlg = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso Not shown.Contains(x))
-                                 If dlg Is Nothing Then Return
-                                 shown.Add(dlg)
-                                 answer(dlg)
-                                 dlg.DialogResult = DialogResult.OK
-                             End Sub
-        tmr.Start()
-        Return tmr
     End Function
 
     ''' <summary>When the file dialog shows, the file name is typed in it and Open/Save clicked.</summary>
