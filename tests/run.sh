@@ -5,7 +5,7 @@ cd "$(dirname "$0")/.."
 dotnet build ValneRioiPoint.slnx -nologo -v q || exit 1
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 out=tests/bin/Debug/net48
-mono "$runner" "$out/ValneRioiPoint.Tests.dll" -parallel none -noshadow -xml "$out/results.xml" "$@"
+timeout 1800 mono "$runner" "$out/ValneRioiPoint.Tests.dll" -parallel none -noshadow -xml "$out/results.xml" "$@"
 total=$(grep -o 'total="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
 failed=$(grep -o 'failed="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
 echo "$((total - failed)) passed, $failed failed"
