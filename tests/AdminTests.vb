@@ -522,6 +522,8 @@ Public Class AdminTests
 
     ''' <summary>When the file dialog shows, the file name is typed in it and Open/Save clicked.</summary>
     Private Shared Sub AnswerFileDialog(dialog As FileDialog, file As String)
+        ' Mono's dialog otherwise opens in the folder it last used, which may be gone.
+        dialog.InitialDirectory = Path.GetDirectoryName(file)
         Dim field = Function(t As Type, name As String) t.GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dialog)
         Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
