@@ -112,24 +112,29 @@ Public Class AssignmentTests
     End Sub
 
     <Fact>
-    Public Sub PlaylistDialogAsksForAPlaylistThenGivesTheSchedule()
+    Public Sub PlaylistDialogStaysOpenOnARefusedOKThenGivesTheSchedule()
         Dim d As New PlaylistAssignment With {.Group = New Group With {.Name = "G1"}}
-        d.Show()
+        Dim texts As List(Of String) = Nothing
+        ' Shown modal, as the program shows it: a refused OK leaves it open for the next step.
+        Answer(Of PlaylistAssignment)(
+            Sub(dlg)
+                texts = AnswerMessage(DialogResult.OK)
+                dlg.btnOK.PerformClick()
+                Answer(Of PlaylistAssignment)(
+                    Sub(again)
+                        again.Playlists = New Collection From {New Playlist With {.Name = "V1"}}
+                        again.CheckBoxAllDay.Checked = False
+                        again.MaskedTextBoxTimeFrom.Text = "09:30"
+                        again.btnOK.PerformClick()
+                    End Sub)
+            End Sub)
         Try
-            Dim texts = AnswerMessage(DialogResult.OK)
-            d.btnOK.PerformClick()
+            Assert.Equal(DialogResult.OK, d.ShowDialog())
             Assert.Equal("No playlist selected.", texts.Single())
-            Assert.Equal(DialogResult.None, d.DialogResult)
-
-            d.Playlists = New Collection From {New Playlist With {.Name = "V1"}}
-            d.CheckBoxAllDay.Checked = False
-            d.MaskedTextBoxTimeFrom.Text = "09:30"
-            d.btnOK.PerformClick()
-            Assert.Equal(DialogResult.OK, d.DialogResult)
             Dim a As Assignment = d.Assignment
             Assert.Equal("G1||V1|102|09:30:00|18:00:00", String.Join("|", a.Group, a.Player, a.Playlist, a.Priority, a.TimeFrom, a.TimeTo))
         Finally
-            d.Close()
+            d.Dispose()
         End Try
     End Sub
 

@@ -439,7 +439,7 @@ Partial Class MMSAssignment
         '
         'btnOK
         '
-        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnOK.Font = New System.Drawing.Font("Segoe UI", 9.0!)
         Me.btnOK.Location = New System.Drawing.Point(627, 557)
         Me.btnOK.Name = "btnOK"

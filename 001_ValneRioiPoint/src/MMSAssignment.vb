@@ -244,7 +244,7 @@ Public Class MMSAssignment
     End Sub
 
     ''' <summary>
-    ''' btnOK carries DialogResult OK; resetting it to None on a failed check keeps the dialog open.
+    ''' The dialog closes with OK only once every check has passed; None on a failed check keeps it open.
     ''' Checks stop at the first failure.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
@@ -319,6 +319,7 @@ Public Class MMSAssignment
                 DialogResult = System.Windows.Forms.DialogResult.None
                 Exit Sub
             End If
+            DialogResult = System.Windows.Forms.DialogResult.OK
         Catch ex As Exception
             If Not ex Is Nothing Then
                 Throw New Exception("Error occured: " & ex.Message)

@@ -68,7 +68,7 @@ Partial Class PlaylistAssignment
         '
         'btnOK
         '
-        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnOK.Font = New System.Drawing.Font("Segoe UI", 9.0!)
         Me.btnOK.Location = New System.Drawing.Point(224, 452)
         Me.btnOK.Name = "btnOK"

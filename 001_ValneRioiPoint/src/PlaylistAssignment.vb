@@ -208,8 +208,8 @@ Public Class PlaylistAssignment
         Try
             If ComboBoxPlayer.SelectedIndex = -1 Then
                 MsgBox("No player selected.", MsgBoxStyle.Exclamation, ccProgramName)
-                ' btnOK closes with OK by default. Resetting to None keeps the dialog open so the
-                ' user can correct the entry.
+                ' The dialog closes with OK only once every check has passed; None keeps it open
+                ' so the user can correct the entry.
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Exit Sub
             End If
@@ -247,6 +247,7 @@ Public Class PlaylistAssignment
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Exit Sub
             End If
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
             If Not (ex Is Nothing) Then
                 Throw New Exception("Error occured: " & ex.Message)

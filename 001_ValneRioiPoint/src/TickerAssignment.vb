@@ -265,8 +265,8 @@ Public Class TickerAssignment
         Try
             If ComboBoxPlayer.SelectedIndex = -1 Then
                 MsgBox("No player selected.", MsgBoxStyle.Exclamation, ccProgramName)
-                ' The OK button's DialogResult would close the form. Resetting it to None keeps
-                ' the dialog open after a failed check.
+                ' The dialog closes with OK only once every check has passed; None keeps it open
+                ' after a failed check.
                 Me.DialogResult = DialogResult.None
                 Return
             End If
@@ -301,6 +301,7 @@ Public Class TickerAssignment
                 Me.DialogResult = DialogResult.None
                 Return
             End If
+            Me.DialogResult = DialogResult.OK
         Catch ex As Exception
             If Not ex Is Nothing Then
                 Throw New Exception("Error occured: " + ex.Message)

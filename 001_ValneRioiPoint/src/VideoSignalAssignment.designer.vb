@@ -82,7 +82,7 @@ Partial Class VideoSignalAssignment
         '
         'btnOK
         '
-        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnOK.Font = New System.Drawing.Font("Segoe UI", 9!)
         Me.btnOK.Location = New System.Drawing.Point(224, 621)
         Me.btnOK.Name = "btnOK"

@@ -290,8 +290,8 @@ Public Class VideoSignalAssignment
         Try
             If Me.ComboBoxPlayer.SelectedIndex = -1 Then
                 MsgBox("No player selected.", MsgBoxStyle.Exclamation, ccProgramName)
-                ' btnOK has DialogResult OK, so the form would close after Click. Resetting it to
-                ' None keeps the dialog open for correction.
+                ' The dialog closes with OK only once every check has passed; None keeps it open
+                ' for correction.
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Return
             End If
@@ -346,7 +346,9 @@ Public Class VideoSignalAssignment
             If Not (Me.CheckBoxDay1.Checked Or Me.CheckBoxDay2.Checked Or Me.CheckBoxDay3.Checked Or Me.CheckBoxDay4.Checked Or Me.CheckBoxDay5.Checked Or Me.CheckBoxDay6.Checked Or Me.CheckBoxDay7.Checked) Then
                 MsgBox("There are no days of the week selected. Choose at least one.", MsgBoxStyle.Exclamation, ccProgramName)
                 Me.DialogResult = Windows.Forms.DialogResult.None
+                Return
             End If
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
             Throw New Exception("Error occured: " & ex.Message)
         End Try

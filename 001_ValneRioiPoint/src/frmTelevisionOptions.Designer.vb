@@ -42,7 +42,7 @@ Partial Class frmTelevisionOptions
         'btnOK
         '
         Me.btnOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnOK.Font = New System.Drawing.Font("Segoe UI", 9.0!)
         Me.btnOK.Location = New System.Drawing.Point(336, 464)
         Me.btnOK.Name = "btnOK"

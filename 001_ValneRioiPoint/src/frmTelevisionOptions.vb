@@ -16,9 +16,10 @@ Public Class frmTelevisionOptions
         ' Equal minimum and maximum values are accepted.
         If (Properties.MinimumChannel > Properties.MaximumChannel) Then
             MsgBox("The value of the maximum channel number must be larger than the minimum channel number.", MsgBoxStyle.Exclamation, modProductInfo.ccProgramName)
-            ' btnOK's DialogResult would close the form after this handler; setting None keeps the
-            ' dialog open.
+            ' The dialog closes with OK only when the range is valid; None keeps it open.
             Me.DialogResult = Windows.Forms.DialogResult.None
+        Else
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 End Class
