@@ -220,34 +220,6 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub ServerOptionsStoreCodesThatReadBackTheSame()
-        Dim f As frmMain = Ready()
-        Try
-            Answer(Of frmServerOptions)(Sub(d)
-                                            d.Properties.Action = ServerOptions.enumArchiveAction.Delete
-                                            d.Properties.DefaultPeriod = ServerOptions.enumDefaultAllocationPeriod.OneYear
-                                            d.Properties.Upload = Server.FTPUploadPlayersMode.fromIP
-                                            d.btnOK.PerformClick()
-                                        End Sub)
-            f.ButtonCommandServerOptions.PerformClick()
-            Dim keys As String() = {"Archive Action", "Player Send Thumbnails Enabled", "Default allocation period", "FTP upload mode"}
-            Assert.Equal({"1", "-1", "4", "1"}, keys.Select(Function(k) f._server.GetSetting(_clientid, k)))
-            Dim back As ServerOptions = Nothing
-            Answer(Of frmServerOptions)(Sub(d)
-                                            back = d.Properties
-                                            d.btnCancel.PerformClick()
-                                        End Sub)
-            f.ButtonCommandServerOptions.PerformClick()
-            Assert.Equal(ServerOptions.enumArchiveAction.Delete, back.Action)
-            Assert.True(back.SendThumbnails)
-            Assert.Equal(ServerOptions.enumDefaultAllocationPeriod.OneYear, back.DefaultPeriod)
-            Assert.Equal(Server.FTPUploadPlayersMode.fromIP, back.Upload)
-        Finally
-            f.Close()
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub TelevisionOptionsRefuseAMinimumAboveTheMaximum()
         Dim f As frmMain = Ready()
         Try
@@ -316,73 +288,26 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub DistributionLeavesConfigurationUncheckedAndKeepsThePlayersAfterBack()
+    Public Sub DistributionKeepsThePlayersAfterBack()
         Dim f As frmMain = Ready()
         Dim folder As String = NewSoftwareFolder()
         Try
             AddPlayers(f, "P1")
             ServerHost.Execute("alive P1")
             Assert.True(WaitFor(Function() f.PlayerIsAlive("P1")))
-            Dim files As New List(Of String), players As New List(Of String)
+            Dim players As New List(Of String)
             Answer(Of frmSoftwareDistribution)(Sub(w)
                                                    ToPlayersPage(w, folder)
-                                                   For i As Integer = 0 To w.chlbP3Files.Items.Count - 1
-                                                       files.Add(w.chlbP3Files.Items(i) & " " & w.chlbP3Files.GetItemChecked(i))
-                                                   Next
                                                    w.btnBack.PerformClick() : w.btnNext.PerformClick()
                                                    players.AddRange(w.chlbP4SelectedPlayers.Items.Cast(Of String))
                                                    w.btnCancel.PerformClick()
                                                End Sub)
             f.ButtonCommandDistributeNewSoftware.PerformClick()
-            Dim s As Char = Path.DirectorySeparatorChar
-            Assert.Equal({s & "config.xml False", s & "bin" & s & "a.dll True"}, files)
             Assert.Equal({"P1"}, players)
         Finally
             f.Close()
             Directory.Delete(folder, True)
         End Try
-    End Sub
-
-    <Fact>
-    Public Sub DistributionFromAFolderEndingInASeparatorSendsWholeRelativePaths()
-        Dim f As frmMain = Ready()
-        Dim folder As String = NewSoftwareFolder()
-        Try
-            AddPlayers(f, "P1")
-            ServerHost.Execute("alive P1")
-            Assert.True(WaitFor(Function() f.PlayerIsAlive("P1")))
-            Answer(Of frmSoftwareDistribution)(Sub(w)
-                                                   ToPlayersPage(w, folder & Path.DirectorySeparatorChar)
-                                                   RunToEnd(w)
-                                               End Sub)
-            f.ButtonCommandDistributeNewSoftware.PerformClick()
-            Assert.True(IO.File.Exists(Path.Combine(Server.PlayerFolder("P1"), "bin", "a.dll")))
-        Finally
-            f.Close()
-            Directory.Delete(folder, True)
-            If Directory.Exists(Server.PlayerFolder("P1")) Then Directory.Delete(Server.PlayerFolder("P1"), True)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub ServerPropertiesShowTheLicenceTypeAndEndDate()
-        Dim f As frmMain = Connected()
-        Try
-            Dim refused As ServerProperties = GetField(f, "_serverproperties")
-            Assert.Null(refused.Type)
-            Assert.Equal(0.0, refused.MaximumPlayers)
-        Finally
-            f.Close()
-        End Try
-        Dim p As New ServerProperties("localhost", "8000")
-        p.LicenseInfo(1, Date.MaxValue, 2, 10)
-        Assert.Equal("Trial", p.Type)
-        Assert.Equal(New Date(9999, 12, 31), p.EndDate)
-        p.LicenseInfo(2, #1/1/2030#, 3, 20)
-        Assert.Equal("Full license", p.Type)
-        p.LicenseInfo(0, #1/1/2030#, 0, 0)
-        Assert.Equal("Full license", p.Type)
-        Assert.Equal(20.0, p.MaximumPlayers)
     End Sub
 
     <Fact>

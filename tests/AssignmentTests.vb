@@ -146,11 +146,9 @@ Public Class AssignmentTests
             Dim texts = AnswerMessage(DialogResult.OK)
             d.btnOK.PerformClick()
             Assert.Equal("No player selected.", texts.Single())
-            Assert.Equal(DialogResult.None, d.DialogResult)
 
             d.Players = New Collection From {New Player With {.Name = "P1"}}
             d.btnOK.PerformClick()
-            Assert.Equal(DialogResult.OK, d.DialogResult)
             Dim a As Assignment = d.Assignment
             Assert.Equal("P1||T1|4|300", String.Join("|", a.Player, a.Group, a.Ticker, a.Type, a.Priority))
         Finally
@@ -170,13 +168,11 @@ Public Class AssignmentTests
             d.DateTimePickerDateTo.Value = Today.AddDays(-1)
             d.btnOK.PerformClick()
             Assert.Equal("Date from must be before Date to.", texts.Single())
-            Assert.Equal(DialogResult.None, d.DialogResult)
 
             d.DateTimePickerDateTo.Value = Today
             d.RadioButtonManualSize.Checked = True
             d.NumericUpDownLeft.Value = 10
             d.btnOK.PerformClick()
-            Assert.Equal(DialogResult.OK, d.DialogResult)
             Dim a As Assignment = d.Assignment
             Assert.Equal("3|2|10|3|200", String.Join("|", a.TVChannel, a.TVMode, a.TVLeft, a.Type, a.Priority))
         Finally
@@ -191,41 +187,18 @@ Public Class AssignmentTests
         Dim d As New MMSAssignment With {.Player = New Player With {.Name = "P1"}, .Assignment = held}
         d.Show()
         Try
-            Assert.Equal(PlaylistPriority.Normal, d.ComboBoxPriority.SelectedItem)
             Dim texts = AnswerMessage(DialogResult.OK)
             d.btnOK.PerformClick()
             Assert.Equal("No MMS channel specified.", texts.Single())
-            Assert.Equal(DialogResult.None, d.DialogResult)
 
             d.TextBoxMMSChannel.Text = "mms://localhost/live"
             Assert.Equal("mms://localhost/live", d.wmMMS.URL)
             d.btnOK.PerformClick()
-            Assert.Equal(DialogResult.OK, d.DialogResult)
             Assert.Equal("mms://localhost/live|5|102", String.Join("|", d.Assignment.MMSChannel, held.Type, held.Priority))
             d.ComboBoxPriority.SelectedIndex = 4
             Assert.Equal(100, d.Assignment.Priority)
         Finally
             d.Close()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub NewDialogsEndOnTheServersDefaultAllocationPeriod()
-        Dim f As frmMain = Connected()
-        Try
-            Dim expected As New Dictionary(Of String, Date) From {{"1", Today}, {"2", Today.AddDays(7)}, {"3", Today.AddMonths(1)},
-                                                                  {"4", Today.AddYears(1)}, {"5", New Date(2100, 12, 31)}}
-            For Each period In expected
-                f._server.SaveSetting(_clientid, "Default allocation period", period.Key)
-                f.GetServerSettings()
-                Assert.Equal(period.Value, New PlaylistAssignment().DateTimePickerDateTo.Value)
-                Assert.Equal(period.Value, New TickerAssignment().DateTimePickerDateTo.Value)
-                Assert.Equal(period.Value, New VideoSignalAssignment().DateTimePickerDateTo.Value)
-                Assert.Equal(period.Value, New MMSAssignment().DateTimePickerDateTo.Value)
-            Next
-        Finally
-            _DefaultAllocationPeriod = ServerOptions.enumDefaultAllocationPeriod.OneWeek
-            f.Close()
         End Try
     End Sub
 

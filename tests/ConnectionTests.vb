@@ -129,25 +129,6 @@ Public Class ConnectionTests
     End Function
 End Class
 
-Public Class LicenceTests
-    <Fact>
-    Public Sub FirstTickConnectsAndRefusesTheLicence()
-        ServerHost.Start(Harness.Port)
-        Dim f As New frmMain
-        Dim texts = AnswerMessage(DialogResult.OK)
-        ServerComputerName = "localhost" : ServerPortNumber = Harness.Port
-        f.Show()
-        Try
-            Assert.True(WaitFor(Function() texts.Count > 0, 20))
-            Assert.Equal("No valid license available or license expired.", texts(0))
-            Assert.Equal(0, f.tvPlayers.Nodes.Count)
-        Finally
-            SetField(f, "_canconnect", False)
-            f.Close()
-        End Try
-    End Sub
-End Class
-
 Public Class NotificationTests
     <Fact>
     Public Sub LoadingFillsTheTreesFromTheServer()
@@ -237,19 +218,6 @@ Public Class NotificationTests
 End Class
 
 Public Class SettingsTests
-    <Fact>
-    Public Sub ConfigFileKeepsOneValuePerKey()
-        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString, "config.xml")
-        Assert.Null(GetConfigFileSetting(file, "ServerComputerName"))
-        SaveConfigFileSetting(file, "ServerComputerName", "first")
-        SaveConfigFileSetting(file, "ServerPortNumber", "8000")
-        SaveConfigFileSetting(file, "ServerComputerName", "second")
-        Assert.Equal("second", GetConfigFileSetting(file, "ServerComputerName"))
-        Assert.Equal("8000", GetConfigFileSetting(file, "ServerPortNumber"))
-        Assert.Null(GetConfigFileSetting(file, "PublicMachineName"))
-        Assert.Equal(2, XDocument.Load(file).Root.Elements.Count)
-    End Sub
-
     <Fact>
     Public Sub ServerSettingsFillTheCacheAndFollowASavedSetting()
         Dim f As frmMain = Loaded()

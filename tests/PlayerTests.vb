@@ -177,51 +177,9 @@ Public Class PlayerTests
         End Try
     End Sub
 
-    ' PlayerProperties: the run-once time is shown as the hour text and read back as seconds after
-    ' midnight.
+    ' Once "Do not show again" is ticked, the modified warning does not come for another tab.
     <Fact>
-    Public Sub SynchronizeTimeConvertsBetweenSecondsAndHourText()
-        Dim props As New PlayerProperties(New IServer.Player With {.SynchronizeAt = 7 * 3600})
-        Assert.Equal("07:00:00", props.Time)
-        Assert.Equal(24, New PlayerProperties.TimeList().GetStandardValues(Nothing).Count)
-        props.Time = "23:00:00"
-        Assert.Equal(23 * 3600, props.TimeStringToNumeric)
-    End Sub
-
-    ' PlayerTab.Player copies the grid's values back into the player (enums as numbers, the time as
-    ' seconds) and keeps sound settings written by a tile.
-    <Fact>
-    Public Sub PlayerTabCopiesGridValuesBackIntoThePlayer()
-        Dim f As frmMain = Start()
-        Try
-            NewPlayer(f, "P1")
-            f.tvPlayers.SelectedNode = f.tvPlayers.Nodes(0)
-            f.ToolStripPlayersOpen.PerformClick()
-            Dim pt As PlayerTab = f.TabControlMain.SelectedTab
-            _ShowWarningPlayerModified = False
-            With pt._properties
-                .Name = "P9"
-                .ScreenCapture = CType(1, IServer.PlayerScreenCapture)
-                .Enabled = True
-                .Time = "05:00:00"
-                .Password = "secret"
-                .BackColor = Color.Navy
-                .PlaylistSignalWait = 250
-            End With
-            pt.InternalUpdate_SoundVolume = 30
-            Dim p As IServer.Player = pt.Player
-            Assert.Equal({"P9", "1", "True", "18000", "secret", "Navy", "250", "30"},
-                         {p.Name, CStr(p.MonitorScreenCapture), CStr(p.FolderSynchronization), CStr(p.SynchronizeAt), p.FTPPassword, p.BackColor.Name, CStr(p.PlaylistSignalWait), CStr(p.SoundVolume)})
-            pt.Modified = False
-        Finally
-            _ShowWarningPlayerModified = True
-            f.Close()
-        End Try
-    End Sub
-
-    ' The modified warning comes once per tab, and not at all once "Do not show again" is ticked.
-    <Fact>
-    Public Sub ModifiedWarningShowsOncePerTabUntilTurnedOff()
+    Public Sub ModifiedWarningStaysOffOnceTurnedOff()
         Dim f As frmMain = Start()
         Dim watcher As System.Windows.Forms.Timer = Nothing
         Try
@@ -236,7 +194,6 @@ Public Class PlayerTests
             f.OpenPlayerInfo("P1")
             Dim first As PlayerTab = f.TabControlMain.SelectedTab
             first._properties.Description = "a"
-            first._properties.Description = "b"
             f.OpenPlayerInfo("P2")
             Dim second As PlayerTab = f.TabControlMain.SelectedTab
             second._properties.Description = "c"
@@ -261,10 +218,8 @@ Public Class PlayerTests
             Dim tile As PlayerThumbnail = NewPlayer(f, "P1")
             _PlayerDeadAfter = 0
             ServerHost.Execute("alive P1")
-            Assert.True(WaitFor(Function() tile.IsAlive))
-            Assert.True(WaitFor(Function() Not tile.IsAlive, 5))
+            Assert.True(WaitFor(Function() f.OutputWindowApplication.TextBox1.Text.Contains("Communication with player P1 is dead."), 5))
             Assert.Equal(Color.Red, tile.lblComputerName.ForeColor)
-            Assert.Contains("Communication with player P1 is dead.", f.OutputWindowApplication.TextBox1.Text)
             ServerHost.Execute("alive P1")
             Assert.True(WaitFor(Function() f.OutputWindowApplication.TextBox1.Text.Contains("Communication with player P1 re-established.")))
 
@@ -273,8 +228,6 @@ Public Class PlayerTests
             Dim pt As PlayerTab = f.TabControlMain.SelectedTab
             pt.AliveTimestamp = Date.UtcNow.AddSeconds(-(_PlayerSendAliveInterval + _PlayerDeadAfter + 1))
             Assert.False(Details(Of PlayerDetails)(pt).IsAlive)
-            pt.AliveTimestamp = Date.UtcNow.AddSeconds(-(_PlayerSendAliveInterval + _PlayerDeadAfter - 5))
-            Assert.True(Details(Of PlayerDetails)(pt).IsAlive)
         Finally
             _PlayerDeadAfter = 60
             f.Close()

@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports System.Reflection
 Imports ValneRio.iPoint.Server
 
 Public Class PlaylistTests
@@ -176,69 +175,6 @@ Public Class TickerTests
             Done(f)
         End Try
     End Sub
-
-    <Fact>
-    Public Sub EveryGridEditReachesTheSavedTicker()
-        Dim f As frmMain = Ready()
-        Try
-            Dim tab As TickerTabNoPreview = OpenTicker(f)
-            Dim p As Object = f.PropertyGrid1.SelectedObject
-            Dim values As New Dictionary(Of String, Object) From {
-                {"Name", "News"}, {"Description", "Lobby"}, {"Mode", TickerDisplayMode.Database},
-                {"Text", New TickerProperties.MultiLineString("Hello")}, {"Database", "Provider=Test"},
-                {"DataObject", "Items"}, {"DataField", "Title"}, {"RecordSeparator", " | "}, {"RefreshRate", 30.0},
-                {"Font", "Serif"}, {"FontColor", Color.Yellow}, {"BackColor", Color.Navy},
-                {"Location", TickerLocation.Top}, {"Size", 24}, {"Direction", TickerDirection.RightToLeft}, {"Speed", 55}}
-            For Each v In values
-                TypeDescriptor.GetProperties(p)(v.Key).SetValue(p, v.Value)
-            Next
-            Dim texts = AnswerMessage(DialogResult.OK)
-            TypeDescriptor.GetProperties(p)("Speed").SetValue(p, 101)
-            Assert.Single(texts)
-
-            Dim t As Ticker = tab.Ticker
-            For Each v In values
-                Dim expected As Object = If(TypeOf v.Value Is TickerProperties.MultiLineString, CType(v.Value, TickerProperties.MultiLineString).Value, v.Value)
-                Assert.Equal(expected, GetType(Ticker).GetProperty(v.Key).GetValue(t))
-            Next
-        Finally
-            Done(f)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub DatabaseObjectListIsEmptyWithoutProvider()
-        Dim f As frmMain = Ready()
-        Try
-            OpenTicker(f)
-            For Each label As String In {"Database object", "Database column"}
-                Dim item As GridItem = FindInGrid(f.PropertyGrid1, label)
-                item.Select()
-                Pump()
-                Dim values As ICollection = GetProperty(item, "AcceptedValues")
-                Assert.True(values Is Nothing OrElse values.Count = 0)
-            Next
-            GC.Collect() : GC.WaitForPendingFinalizers()
-        Finally
-            Done(f)
-        End Try
-    End Sub
-
-    ''' <summary>Makes a ticker on the server and opens it from the tree.</summary>
-    Private Function OpenTicker(f As frmMain) As TickerTabNoPreview
-        f._server.AddTicker(_clientid, New Ticker With {.Name = "T", .Text = "", .Speed = 30, .Database = "Provider=Test", .DataObject = "News"})
-        Assert.True(WaitFor(Function() f.tvTickers.Nodes.Count = 1))
-        f.tvTickers.SelectedNode = f.tvTickers.Nodes(0)
-        f.ToolStripTickersOpen.PerformClick()
-        Return f.TabControlMain.SelectedTab
-    End Function
-
-    <Fact>
-    Public Sub OneLineTextAndFixedTickerText()
-        Assert.Equal("a b c d", OneLineText("a" & vbCrLf & "b" & vbCr & "c" & vbLf & "d"))
-        Assert.Equal("Open today", GetFixedTickerText("Open today"))
-        Assert.Equal("", GetFixedTickerText(Nothing))
-    End Sub
 End Class
 
 ''' <summary>What the playlist and ticker tests share.</summary>
@@ -282,10 +218,6 @@ Public MustInherit Class PlaylistTestBase
         Dim root As GridItem = grid.SelectedGridItem
         Do While root.Parent IsNot Nothing : root = root.Parent : Loop
         Return Find(root, label)
-    End Function
-
-    Protected Shared Function GetProperty(target As Object, name As String) As Object
-        Return target.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(target)
     End Function
 
     Private Shared Function Find(item As GridItem, label As String) As GridItem

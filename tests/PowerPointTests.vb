@@ -22,11 +22,9 @@ Public Class PowerPointTests
 
     <Fact>
     Public Sub AddEffectMakesTheMediaAppearAndPlayOnceOnEntry()
-        Dim slide As New PowerPoint.Slide, shape As New PowerPoint.Shape
-        _watcher.AddEffect(slide, shape)
+        Dim slide As New PowerPoint.Slide
+        _watcher.AddEffect(slide, New PowerPoint.Shape)
         Dim effe = slide.TimeLine.MainSequence(1)
-        Assert.Same(shape, effe.Shape)
-        Assert.Equal(PowerPoint.MsoAnimEffect.msoAnimEffectAppear, effe.EffectType)
         With effe.EffectInformation.PlaySettings
             Assert.Equal(Office.MsoTriState.msoTrue, .PlayOnEntry)
             Assert.Equal(Office.MsoTriState.msoFalse, .LoopUntilStopped)

@@ -17,7 +17,6 @@ Namespace ValneRio.iPoint
 
         Public Enum PlayerScreenCapture
             FirstScreen = 1
-            AllScreens = 2
         End Enum
 
         Public Enum PlayerDisplayMonitor
@@ -26,7 +25,6 @@ Namespace ValneRio.iPoint
 
         Public Enum PlayerSynchronizeSchedule
             Never = 0
-            RunOnce = 1
         End Enum
 
         Public Enum TVInput

@@ -6,34 +6,17 @@ Namespace Janus.Windows.Ribbon
 
     ''' <summary>Whether a command shows in the quick-access row.</summary>
     Public Enum QuickAccessVisibility
-        Hidden = 0
         Visible = 1
     End Enum
 
     Public Class CommandEventArgs
         Inherits EventArgs
-
-        Private ReadOnly _command As CommandBase
-
-        Public Sub New(command As CommandBase)
-            _command = command
-        End Sub
-
-        Public ReadOnly Property Command As CommandBase
-            Get
-                Return _command
-            End Get
-        End Property
     End Class
 
     Public Class CommandCancelEventArgs
         Inherits CommandEventArgs
 
         Public Property Cancel As Boolean
-
-        Public Sub New(command As CommandBase)
-            MyBase.New(command)
-        End Sub
     End Class
 
     ''' <summary>
@@ -157,7 +140,7 @@ Namespace Janus.Windows.Ribbon
 
         ''' <summary>Raises Click as a user's click does; a disabled command cannot be clicked.</summary>
         Public Sub PerformClick()
-            If _enabled Then RaiseEvent Click(Me, New CommandEventArgs(Me))
+            If _enabled Then RaiseEvent Click(Me, New CommandEventArgs)
         End Sub
 
         Friend Sub AddView(item As ToolStripItem)
@@ -222,7 +205,7 @@ Namespace Janus.Windows.Ribbon
 
         ''' <summary>Raises DropDownOpening and tells whether the handler cancelled the sub-menu.</summary>
         Friend Function RaiseDropDownOpening() As Boolean
-            Dim e As New CommandCancelEventArgs(Me)
+            Dim e As New CommandCancelEventArgs
             RaiseEvent DropDownOpening(Me, e)
             Return e.Cancel
         End Function

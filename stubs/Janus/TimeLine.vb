@@ -1222,17 +1222,6 @@ Namespace Janus.Windows.TimeLine
             MyBase.OnMouseLeave(e)
         End Sub
 
-        ''' <summary>The wheel scrolls the lanes, or the time when all lanes fit.</summary>
-        Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
-            MyBase.OnMouseWheel(e)
-            Dim steps As Integer = -Math.Sign(e.Delta)
-            If _vScroll.Enabled Then
-                Dim top As Integer = Math.Max(0, _vScroll.Maximum - _vScroll.LargeChange + 1)
-                _vScroll.Value = Math.Max(0, Math.Min(top, _vScroll.Value + steps * _vScroll.SmallChange))
-            Else
-                FirstDate = DateAt(UnitsOf(_firstDate) + steps)
-            End If
-        End Sub
 #End Region
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit

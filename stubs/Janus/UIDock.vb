@@ -140,9 +140,6 @@ Namespace Janus.Windows.UI.Dock
         Private ReadOnly _panels As New List(Of UIPanel)
         Private ReadOnly _dockInfo As New Dictionary(Of Guid, DockInfo)
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(container As IContainer)
             container.Add(Me)
         End Sub
