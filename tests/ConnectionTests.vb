@@ -87,6 +87,8 @@ Public Class ConnectionTests
         f.Show()
         Try
             Assert.True(WaitFor(Function() texts.Count > 0, 20))
+            Assert.Equal("No valid license available or license expired.", texts(0))
+            Assert.Equal(0, f.tvPlayers.Nodes.Count)
             Dim oldid As Guid = _clientid
             f.ButtonCommandFileDisconnect.PerformClick()
             Assert.True(f.ButtonCommandFileConnect.Enabled)
