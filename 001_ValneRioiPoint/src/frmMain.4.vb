@@ -275,7 +275,8 @@ Partial Public Class frmMain
                 serverProv = New Channels.BinaryServerFormatterSinkProvider
                 serverProv2 = New Channels.BinaryClientFormatterSinkProvider
                 props = New Hashtable
-                serverProv.TypeFilterLevel = Runtime.Serialization.Formatters.TypeFilterLevel.Full
+                ' The server calls back with plain data only: what reaches this port is read at the low level.
+                serverProv.TypeFilterLevel = Runtime.Serialization.Formatters.TypeFilterLevel.Low
                 props.Add("name", ccProgramName)
                 props.Add("port", 0)
                 If ServerPublicMachineName <> "" Then props.Add("machineName", ServerPublicMachineName)
