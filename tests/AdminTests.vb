@@ -336,6 +336,27 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheProgramStaysOpenWhenASaveFails()
+        Dim f As frmMain = Ready()
+        Try
+            AddPlayers(f, "P1")
+            _ShowWarningPlayerModified = False
+            f.OpenPlayerInfo("P1") : Edit(f, "Hall")
+            ' The server is no longer reached, so the save fails.
+            CType(f.TabControlMain.SelectedTab, PlayerTab).Server = Activator.GetObject(GetType(Server), "tcp://localhost:1/Connect")
+            Dim texts = AnswerMessages(DialogResult.Yes, DialogResult.OK)
+            f.Close()
+            Assert.Equal(2, texts.Count)
+            Assert.True(f.Visible)
+            Assert.Equal(2, f.TabControlMain.TabPages.Count)
+        Finally
+            _ShowWarningPlayerModified = True
+            If f.Visible Then AnswerMessages(DialogResult.No)
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ClosingAModifiedTabAsksToSaveAndCancelKeepsIt()
         Dim f As frmMain = Ready()
         Try

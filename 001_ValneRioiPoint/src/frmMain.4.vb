@@ -80,6 +80,8 @@ Partial Public Class frmMain
                                     .Save()
                                 End With
                             End If
+                            ' A save that failed has shown its error and left the tab modified: stay open.
+                            If CObj(tab).Modified Then e.Cancel = True : Return
                         Case vbCancel
                             e.Cancel = True
 
@@ -110,7 +112,9 @@ Partial Public Class frmMain
                 End If
             Next
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
+            e.Cancel = True
+            Return
         End Try
 
         Try
