@@ -127,7 +127,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        On Error Resume Next
+        On Error GoTo LoadError
         Dim objThreadExceptionHandler As New ThreadExceptionHandler()
         AddHandler Application.ThreadException, AddressOf objThreadExceptionHandler.Application_ThreadException
 
@@ -227,6 +227,11 @@ Partial Public Class frmMain
             .AutoReset = False
             .Start()
         End With
+        Exit Sub
+LoadError:
+        ' A step that fails is reported, and the start goes on with the next one.
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, ccProgramName)
+        Resume Next
     End Sub
 
     Private Sub ConnectServer()
