@@ -136,6 +136,7 @@ Public Class NotificationTests
     Public Sub LoadingFillsTheTreesFromTheServer()
         Dim f As frmMain = Loaded(False)
         Try
+            f._server.AddPlayer(_clientid, New Player With {.Name = "P0", .Description = "\"})
             f._server.AddPlayer(_clientid, New Player With {.Name = "P1"})
             f._server.AddGroup(_clientid, New Group With {.Name = "G1"})
             f._server.AddPlaylist(_clientid, New Playlist With {.Name = "V1", .Type = PlaylistType.Video})
@@ -144,11 +145,19 @@ Public Class NotificationTests
             Invoke(f, "PopulatePlayersThread") : Invoke(f, "PopulateGroupsThread")
             Invoke(f, "PopulatePlaylistsThread") : Invoke(f, "PopulateTickersThread")
             Pump()
-            Assert.Equal({"G1", "P1"}, Texts(f.tvPlayers.Nodes))
+            ' A description that is only the separator names no folder: the player stays at the top.
+            Assert.Equal({"G1", "P0", "P1"}, f.tvPlayers.Nodes.Cast(Of TreeNode).Select(Function(n) CStr(CObj(n.Tag).Name)).OrderBy(Function(x) x))
             Assert.Equal({"A1"}, Texts(f.tvPlaylists.Nodes(0).Nodes))
             Assert.Equal({"V1"}, Texts(f.tvPlaylists.Nodes(1).Nodes))
             Assert.Equal({"T1"}, Texts(f.tvTickers.Nodes))
+            ' Without tickers, players and playlists still allow a new assignment.
+            SetField(f, "_canconnect", True)
+            f._server.DeleteTicker(_clientid, f._server.Tickers(_clientid)(1))
+            Invoke(f, "_tmr_Elapsed", Nothing, Nothing)
+            Assert.True(WaitFor(Function() f.tvTickers.Nodes.Count = 0))
+            Assert.True(f.DropDownCommandNewAssignment.Enabled)
         Finally
+            SetField(f, "_canconnect", False)
             f.Close()
         End Try
     End Sub

@@ -166,7 +166,8 @@ Partial Public Class frmMain
                 DropDownCommandNewAssignment.Enabled = True
             Else
                 LinkLabelAssignTicker.Enabled = False
-                DropDownCommandNewAssignment.Enabled = False
+                ' Without tickers, the playlist check above still decides.
+                DropDownCommandNewAssignment.Enabled = (_players.Count > 0) And (_playlists.Count > 0)
             End If
 
             ' Follows the channel range read in GetServerSettings.
@@ -637,10 +638,10 @@ Partial Public Class frmMain
                 Dim p As Player = _players(i)
                 Dim tv1 As TreeNode
 
-                ' A description starting with the separator is a folder path. The player becomes
-                ' the deepest node built from it, keyed by path and labelled with the last
-                ' segment, and SetDisplayName is not applied.
-                If p.Description IsNot Nothing AndAlso p.Description.StartsWith("\") Then
+                ' A description starting with the separator and naming a folder is a folder path.
+                ' The player becomes the deepest node built from it, keyed by path and labelled
+                ' with the last segment, and SetDisplayName is not applied.
+                If p.Description IsNot Nothing AndAlso p.Description.StartsWith("\") AndAlso p.Description.Trim("\"c) <> "" Then
 
                     'roep functie weer aan...
 
