@@ -235,8 +235,8 @@ Public Class Hoster
     End Sub
     Public Overrides Sub PlayerAdded(value As IPoint.IServer.Player)
         If Main IsNot Nothing AndAlso Main.tvPlayers IsNot Nothing Then
-            Dim tn As New TreeNode(value.DBID)
-            If Not Main.tvPlayers.Nodes.Contains(tn) Then
+            Dim tn As TreeNode = Main.tvPlayers.Nodes(CStr(value.DBID))
+            If tn Is Nothing Then
                 ' Gives an audible cue before the new player is handed to the main form.
                 Beep()
                 Main.AddPlayerThread(value)
@@ -262,8 +262,8 @@ Public Class Hoster
     End Sub
     Public Overrides Sub GroupAdded(value As IPoint.IServer.Group)
         If Main IsNot Nothing AndAlso Main.tvPlayers IsNot Nothing Then
-            Dim tn As New TreeNode(value.DBID)
-            If Not Main.tvPlayers.Nodes.Contains(tn) Then
+            Dim tn As TreeNode = Main.tvPlayers.Nodes(CStr(value.DBID))
+            If tn Is Nothing Then
                 Main.AddGroupThread(value)
             End If
         End If
@@ -298,7 +298,7 @@ Public Class Hoster
             ElseIf value.Type = 2 Then
                 tn = Main.tvPlaylists.Nodes(0).Nodes(CStr(value.DBID))
             End If
-            If Not Main.tvPlaylists.Nodes.Contains(tn) Then
+            If tn Is Nothing Then
                 Main.AddPlaylistThread(value)
             End If
         End If
@@ -467,10 +467,10 @@ Public Class Hoster
 
     Public Overrides Sub TickerAdded(value As IPoint.IServer.Ticker)
         If Main IsNot Nothing AndAlso Main.tvTickers IsNot Nothing Then
-            ' The ticker is handed to the main form only when the tree does not already report
-            ' containing this node.
-            Dim tn As New TreeNode(value.DBID)
-            If Not Main.tvTickers.Nodes.Contains(tn) Then
+            ' The ticker is handed to the main form only when the tree has no node keyed by its
+            ' DBID yet.
+            Dim tn As TreeNode = Main.tvTickers.Nodes(CStr(value.DBID))
+            If tn Is Nothing Then
                 Main.AddTickerThread(value)
             End If
         End If
