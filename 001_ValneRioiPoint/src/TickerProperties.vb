@@ -552,7 +552,7 @@ Public Class TickerProperties
                     service = CType(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService)
                     If Not (service Is Nothing) Then
                         If value Is Nothing Then
-                            value = New databasebuilder("")
+                            value = ""
                         End If
 
                         Dim dl As Object
@@ -583,6 +583,7 @@ Public Class TickerProperties
                 Return value
             Catch ex As Exception
                 MsgBox("Error: " & ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
+                Return value
             End Try
         End Function
 
