@@ -418,7 +418,7 @@ Public Class TickerProperties
             If (destinationType Is GetType(System.String)) Then
                 Return True
             End If
-            Return MyBase.CanConvertFrom(context, destinationType)
+            Return MyBase.CanConvertTo(context, destinationType)
         End Function
         '-- converts from
         Public Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object
@@ -516,7 +516,7 @@ Public Class TickerProperties
             If (destinationType Is GetType(System.String)) Then
                 Return True
             End If
-            Return MyBase.CanConvertFrom(context, destinationType)
+            Return MyBase.CanConvertTo(context, destinationType)
         End Function
         '-- converts from
         Public Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object
