@@ -166,7 +166,7 @@ Public Class PlaylistProperties
     ReadOnlyAttribute(False),
     DisplayNameAttribute("Copy local"),
     BindableAttribute(False),
-    DefaultValueAttribute(PlaylistFolderFiles.All),
+    DefaultValueAttribute(True),
     DesignOnlyAttribute(False),
     DescriptionAttribute("False to play the items of a playlist from a networked environment. True to play a local copy of the network items.")>
     Property CopyLocal As Boolean
@@ -184,7 +184,7 @@ Public Class PlaylistProperties
     BrowsableAttribute(True),
     ReadOnlyAttribute(False),
     BindableAttribute(False),
-    DefaultValueAttribute(PlaylistFolderFiles.All),
+    DefaultValueAttribute(False),
     DesignOnlyAttribute(False),
     DescriptionAttribute("Play the playlist files in random order.")>
     Property Randomize As Boolean
@@ -204,7 +204,7 @@ Public Class PlaylistProperties
     ReadOnlyAttribute(False),
     DisplayNameAttribute("Advance time"),
     BindableAttribute(False),
-    DefaultValueAttribute(PlaylistFolderFiles.All),
+    DefaultValueAttribute(10.0),
     DesignOnlyAttribute(False),
     DescriptionAttribute("How long (in seconds) should an image be displayed before going to the next file.")>
     Property AdvanceTime As Double
@@ -229,7 +229,7 @@ Public Class PlaylistProperties
     ReadOnlyAttribute(False),
     DisplayNameAttribute("Send RS232 signals"),
     BindableAttribute(False),
-    DefaultValueAttribute(""),
+    DefaultValueAttribute(False),
     DesignOnlyAttribute(False),
     DescriptionAttribute("Do you want to enable sending of playlist start and end signals to your RS232 port?")>
     Property PlaylistSendSignals As Boolean
@@ -326,7 +326,7 @@ Public Class PlaylistProperties
     ReadOnlyAttribute(False),
     DisplayNameAttribute("RS232 Wait"),
     BindableAttribute(False),
-    DefaultValueAttribute(""),
+    DefaultValueAttribute(0.0),
     DesignOnlyAttribute(False),
     DescriptionAttribute("Wait this number of milliseconds after each communication on the serial port.")>
     Property PlaylistSignalWait As Double
