@@ -533,6 +533,7 @@ Public Class PlaylistDetails
                     RaiseEvent Changed()
                 End If
             End If
+            openFileDialog1.Dispose()
         ElseIf _playlistproperties.Selection = Server.PlaylistSelection.Folder Then
             Dim folderbrowserdialog1 As New OpenServerFileDialogue
             Dim firstdetail As PlaylistItemProperties = Nothing
@@ -576,6 +577,7 @@ Public Class PlaylistDetails
                 End If
 
             End If
+            folderbrowserdialog1.Dispose()
 
         End If
         Me.SetControls()

@@ -140,29 +140,30 @@ Class FilteredFileNameEditor
 
     Public Overloads Overrides Function EditValue(context As System.ComponentModel.ITypeDescriptorContext, provider As IServiceProvider, value As Object) As Object
         On Error Resume Next
-        Dim oForm As New OpenFileDialog
-        If value IsNot Nothing Then 'this is called when our object is created to hold the previous value, likely empty.
-            oForm.FileName = value.ToString()
-        End If
-        ' The filter offered depends on the type of the playlist that owns this item, so it is
-        ' read through the item being edited.
-        Dim oItem As PlaylistItemProperties = context.Instance
-        If oItem.PlaylistProperties.Type = PlaylistType.Multimedia Then
-            oForm.Filter = "Multimedia files|*.bmp;*.jpg;*.gif;*.png;*.ppt;*.pps;*.pptx;*.ppsx;*.pptm;*.avi;*.mov;*.mp4;*.wmv;*.mpeg;*.asf;*.wmd;*.mpg;*.divx;*.vob;*asx;*.wax;*.m3u;*.wvx;*.wmx;*.mid;*.m1v;*.mpa;*.mpe;*.ifo;*.asf;*.wm|" & _
-                    "Images|*.bmp;*.jpg;*.gif;*.png|" & _
-                    "Microsoft PowerPoint presentations|*.ppt;*.pps;*.pptx;*.ppsx;*.pptm|" & _
-                    "Video files|*.avi;*.wmv;*.mpeg;*.asf;*.wmd;*.mpg;*.divx;*.vob;*asx;*.wax;*.m3u;*.wvx;*.wmx;*.mid;*.m1v;*.mpa;*.mpe;*.ifo;*.asf;*.wm|" & _
-                    "All Files|*.*"
-        ElseIf oItem.PlaylistProperties.Type = PlaylistType.Audio Then
-            oForm.Filter = "Music files|*.mp2;*.mp3;*.mp4;*.wav;*.wma|" & _
-                    "All Files|*.*"
-        End If
-        ' The chosen path goes back through the FileName setter, which clears Folder and raises
-        ' Changed.
-        If oForm.ShowDialog() = DialogResult.OK Then
-            Return oForm.FileName 'can manipulate the object here before returning it to the property grid
-        End If
-        Return MyBase.EditValue(context, provider, value) 'if dialog results cancel or close, return original value
+        Using oForm As New OpenFileDialog
+            If value IsNot Nothing Then 'this is called when our object is created to hold the previous value, likely empty.
+                oForm.FileName = value.ToString()
+            End If
+            ' The filter offered depends on the type of the playlist that owns this item, so it is
+            ' read through the item being edited.
+            Dim oItem As PlaylistItemProperties = context.Instance
+            If oItem.PlaylistProperties.Type = PlaylistType.Multimedia Then
+                oForm.Filter = "Multimedia files|*.bmp;*.jpg;*.gif;*.png;*.ppt;*.pps;*.pptx;*.ppsx;*.pptm;*.avi;*.mov;*.mp4;*.wmv;*.mpeg;*.asf;*.wmd;*.mpg;*.divx;*.vob;*asx;*.wax;*.m3u;*.wvx;*.wmx;*.mid;*.m1v;*.mpa;*.mpe;*.ifo;*.asf;*.wm|" & _
+                        "Images|*.bmp;*.jpg;*.gif;*.png|" & _
+                        "Microsoft PowerPoint presentations|*.ppt;*.pps;*.pptx;*.ppsx;*.pptm|" & _
+                        "Video files|*.avi;*.wmv;*.mpeg;*.asf;*.wmd;*.mpg;*.divx;*.vob;*asx;*.wax;*.m3u;*.wvx;*.wmx;*.mid;*.m1v;*.mpa;*.mpe;*.ifo;*.asf;*.wm|" & _
+                        "All Files|*.*"
+            ElseIf oItem.PlaylistProperties.Type = PlaylistType.Audio Then
+                oForm.Filter = "Music files|*.mp2;*.mp3;*.mp4;*.wav;*.wma|" & _
+                        "All Files|*.*"
+            End If
+            ' The chosen path goes back through the FileName setter, which clears Folder and raises
+            ' Changed.
+            If oForm.ShowDialog() = DialogResult.OK Then
+                Return oForm.FileName 'can manipulate the object here before returning it to the property grid
+            End If
+            Return MyBase.EditValue(context, provider, value) 'if dialog results cancel or close, return original value
+        End Using
     End Function
 End Class
 Class FilteredFolderEditor
@@ -179,16 +180,17 @@ Class FilteredFolderEditor
 
     Public Overloads Overrides Function EditValue(context As System.ComponentModel.ITypeDescriptorContext, provider As IServiceProvider, value As Object) As Object
         On Error Resume Next
-        Dim oForm As New FolderBrowserDialog
-        If value IsNot Nothing Then 'this is called when our object is created to hold the previous value, likely empty.
-            oForm.SelectedPath = value.ToString()
-        End If
-        oForm.Description = "Select a folder you want to use."
-        ' The chosen folder goes through the Folder setter, which clears FileName and raises
-        ' Changed.
-        If oForm.ShowDialog() = DialogResult.OK Then
-            Return oForm.SelectedPath 'can manipulate the object here before returning it to the property grid
-        End If
-        Return MyBase.EditValue(context, provider, value) 'if dialog results cancel or close, return original value
+        Using oForm As New FolderBrowserDialog
+            If value IsNot Nothing Then 'this is called when our object is created to hold the previous value, likely empty.
+                oForm.SelectedPath = value.ToString()
+            End If
+            oForm.Description = "Select a folder you want to use."
+            ' The chosen folder goes through the Folder setter, which clears FileName and raises
+            ' Changed.
+            If oForm.ShowDialog() = DialogResult.OK Then
+                Return oForm.SelectedPath 'can manipulate the object here before returning it to the property grid
+            End If
+            Return MyBase.EditValue(context, provider, value) 'if dialog results cancel or close, return original value
+        End Using
     End Function
 End Class

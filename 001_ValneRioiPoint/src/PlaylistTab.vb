@@ -107,6 +107,7 @@ Partial Public Class PlaylistTab
                     If wf.chbDoNotShow.Checked = True Then
                         _ShowWarningPlaylistModified = False
                     End If
+                    wf.Dispose()
                 End If
             End If
 

@@ -46,6 +46,7 @@ Public Class TickerTab
             _Ticker = value
             Me.Text = "Ticker " & value.Name
             _properties = New TickerProperties(_Ticker)
+            If _details IsNot Nothing Then _details.Dispose()
             _details = New TickerDetails
             _details.Left = 0
             _details.Top = 0
@@ -96,6 +97,7 @@ Public Class TickerTab
                     _ModifiedWarningShown = True
                     f.ShowDialog()
                     If f.chbDoNotShow.Checked Then _ShowWarningTickerModified = False
+                    f.Dispose()
                 End If
             End If
             ' QATBSave always mirrors DropDownCommandSave, so these two must change together.
@@ -250,6 +252,7 @@ Public Class TickerTabNoPreview
                     _ModifiedWarningShown = True
                     f.ShowDialog()
                     If f.chbDoNotShow.Checked Then _ShowWarningTickerModified = False
+                    f.Dispose()
                 End If
             End If
             ParentObject.DropDownCommandSave.Enabled = _isModified
