@@ -43,12 +43,13 @@ Public Class PlaylistTests
     Public Sub MoveAndRemoveKeepItemPropertiesWithTheirEntries()
         Dim f As frmMain = Ready()
         Try
-            Dim d As PlaylistDetails = OpenPlaylist(f, PlaylistType.Video, PlaylistSelection.Files, "a", "b", "c")
+            Dim d As PlaylistDetails = OpenPlaylist(f, PlaylistType.Video, PlaylistSelection.Files, "a", "b", "c", "b")
             d.ListBoxItems.SelectedIndex = 0
             d.btnDown.PerformClick()
             d.btnUp.PerformClick()
             d.btnDown.PerformClick()
             d.ListBoxItems.SelectedIndex = 2
+            d.btnRemove.PerformClick()
             d.btnRemove.PerformClick()
             Assert.Equal({"b", "a"}, d.ListBoxItems.Items.Cast(Of String))
             Assert.Equal({"b", "a"}, d.PlaylistItems.Cast(Of PlaylistItem).Select(Function(x) x.FileName))

@@ -360,7 +360,7 @@ Public Class PlaylistDetails
         ' SelectedIndexChanged and rewrite _currentitemindex.
         Dim index As Double = Me.ListBoxItems.SelectedIndex
         Dim item = Me.ListBoxItems.Items(CInt(index))
-        Me.ListBoxItems.Items.Remove(item)
+        Me.ListBoxItems.Items.RemoveAt(CInt(index))
         ' Removes the key of the deleted entry, then shifts each later key down by one. With 4
         ' entries and index 1 removed, Count is 3, "3" moves to "2" and "4" to "3".
         _itemproperties.Remove(CStr(index + 1))
