@@ -418,7 +418,7 @@ Public Class TickerProperties
             If (destinationType Is GetType(System.String)) Then
                 Return True
             End If
-            Return MyBase.CanConvertFrom(context, destinationType)
+            Return MyBase.CanConvertTo(context, destinationType)
         End Function
         '-- converts from
         Public Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object
@@ -516,7 +516,7 @@ Public Class TickerProperties
             If (destinationType Is GetType(System.String)) Then
                 Return True
             End If
-            Return MyBase.CanConvertFrom(context, destinationType)
+            Return MyBase.CanConvertTo(context, destinationType)
         End Function
         '-- converts from
         Public Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object
@@ -552,7 +552,7 @@ Public Class TickerProperties
                     service = CType(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService)
                     If Not (service Is Nothing) Then
                         If value Is Nothing Then
-                            value = New databasebuilder("")
+                            value = ""
                         End If
 
                         Dim dl As Object
@@ -583,6 +583,7 @@ Public Class TickerProperties
                 Return value
             Catch ex As Exception
                 MsgBox("Error: " & ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
+                Return value
             End Try
         End Function
 
