@@ -334,6 +334,57 @@ Public Class PlayerTests
         End Try
     End Sub
 
+    ' Assignment edits belong to their tab: opening or saving another player's or group's tab
+    ' neither drops nor takes them, and the tab's Changed listener already reads the new list.
+    <Fact>
+    Public Sub AssignmentEditsAreSavedByTheirOwnTab()
+        Dim f As frmMain = Start()
+        Try
+            _ShowWarningPlayerModified = False
+            NewPlayer(f, "P1")
+            NewPlayer(f, "P2")
+            f._server.AddPlaylist(_clientid, New IServer.Playlist With {.Name = "A1", .Type = IServer.PlaylistType.Audio})
+            f._server.AddGroup(_clientid, New IServer.Group With {.Name = "G1"})
+            f._server.AddGroup(_clientid, New IServer.Group With {.Name = "G2"})
+            Assert.True(WaitFor(Function() f.tvPlayers.Nodes.Count = 4))
+            Dim addAudio = Sub(ed As AssignmentEditor)
+                               Answer(Of PlaylistAssignment)(Sub(d) d.btnOK.PerformClick())
+                               ed.NewAudioPlaylistToolStripMenuItem.PerformClick()
+                               ed.btnOK.PerformClick()
+                           End Sub
+            Dim owners = Function() String.Join(" ", f._server.Assignments(_clientid).Cast(Of IServer.Assignment).Select(Function(a) a.Player & a.Group))
+
+            f.OpenPlayerInfo("P1")
+            Dim first As PlayerTab = f.TabControlMain.SelectedTab
+            Dim seen As Integer = -1
+            AddHandler first._properties.Changed, Sub() seen = first._properties.Assignments.Count
+            Answer(addAudio)
+            Details(Of PlayerDetails)(first).ToolStripMenuItemAssignments.PerformClick()
+            Assert.Equal(1, seen)
+            f.OpenPlayerInfo("P2")
+            Dim second As PlayerTab = f.TabControlMain.SelectedTab
+            second._properties.Description = "b"
+            second.Save()
+            first.Save()
+            Assert.Equal("P1", owners())
+
+            Dim groups = f.tvPlayers.Nodes.Cast(Of TreeNode).Where(Function(n) TypeOf n.Tag Is IServer.Group).OrderBy(Function(n) n.Text).ToList
+            f.tvPlayers.SelectedNode = groups(0)
+            f.ToolStripPlayersOpen.PerformClick()
+            Dim gt As GroupTab = f.TabControlMain.SelectedTab
+            Answer(addAudio)
+            Details(Of GroupDetails)(gt).ToolStripMenuItemAssignments.PerformClick()
+            f.tvPlayers.SelectedNode = groups(1)
+            f.ToolStripPlayersOpen.PerformClick()
+            gt.Save()
+            Assert.Equal("P1 G1", owners())
+        Finally
+            _ShowWarningPlayerModified = True
+            f.TabControlMain.TabPages.Clear() ' no save question on a failed run
+            f.Close()
+        End Try
+    End Sub
+
     ' --- helpers ---
 
     ''' <summary>Loaded, with the saved view settings (shared by every run on this machine) at their defaults.</summary>

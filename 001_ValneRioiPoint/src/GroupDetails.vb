@@ -83,7 +83,7 @@ Partial Public Class GroupDetails
             If Form.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
                 ' Assignments are copied back only after OK and a reported change.
                 If Form.Changed Then
-                    GroupProperties.AssignmentsChanged = True
+                    ParentTab._properties.AssignmentsChanged = True
                     ParentTab._properties.Assignments = Form.Assignments
 
                 End If

@@ -31,10 +31,10 @@ Public Class GroupProperties
   Dim _description As String
 #Region "Event handlers"
   ''' <summary>
-  ''' This is shared, so the whole application has one flag. The assignments editor sets it, and a
-  ''' save or the construction of any new instance clears it.
+  ''' Each group's properties hold their own flag. The assignments editor sets it, and the tab's
+  ''' save clears it.
   ''' </summary>
-  Public Shared AssignmentsChanged As Boolean
+  Public AssignmentsChanged As Boolean
 
   Public Event Changed()
 #End Region
@@ -43,9 +43,8 @@ Public Class GroupProperties
 
     _name = value.Name
     _description = value.Description
-    ' Because this resets the flag, opening another group's properties discards a pending
-    ' assignment change from any group.
-    GroupProperties.AssignmentsChanged = False
+    ' A new group's properties start with no pending assignment change.
+    AssignmentsChanged = False
   End Sub
 #Region "General properties"
   <CategoryAttribute("Identification"), _
@@ -112,9 +111,9 @@ Public Class GroupProperties
       If editorService.ShowDialog(edForm) = DialogResult.OK Then
         value = edForm.Assignments
         ' The flag is set before the value is returned, so the Assignments setter that receives it
-        ' already sees the flag and raises Changed.
+        ' already sees the flag and raises Changed. It is the edited group's own flag.
         If edForm.Changed = True Then
-          GroupProperties.AssignmentsChanged = True
+          context.Instance.AssignmentsChanged = True
         End If
       End If
       Return value
@@ -135,11 +134,11 @@ Public Class GroupProperties
     End Get
     Set(value As Collection)
       ' Changed is raised only after the editor reported a change, so assignments set from code
-      ' leave the tab unmodified.
-      If GroupProperties.AssignmentsChanged = True Then
+      ' leave the tab unmodified. The value is stored first, so a handler reads the new list.
+      _Assignments = value
+      If AssignmentsChanged = True Then
         RaiseEvent Changed()
       End If
-      _Assignments = value
     End Set
   End Property
 

@@ -38,10 +38,10 @@ Public Class GroupTab
       Next
       Server.SaveGroupPlayers(_clientid, Group, col)
 
-      ' Assignments are sent only when the shared flag shows they were edited in the dialog.
-      If GroupProperties.AssignmentsChanged = True Then
+      ' Assignments are sent only when this group's flag shows they were edited in the dialog.
+      If _properties.AssignmentsChanged = True Then
         Server.SaveAssignments(_clientid, _Group.DBID, Nothing, _properties.Assignments)
-        GroupProperties.AssignmentsChanged = False
+        _properties.AssignmentsChanged = False
       End If
       ' This runs only if every server call succeeded. On any error the message is shown and the
       ' tab stays modified.
@@ -59,8 +59,8 @@ Public Class GroupTab
     Set(value As iPoint.Server.Group)
       _Group = value
       Me.Text = "Group " & value.Name
-      ' A new GroupProperties resets the shared AssignmentsChanged flag, and Assignments set
-      ' before this are not carried over.
+      ' A new GroupProperties starts with AssignmentsChanged cleared, and Assignments set before
+      ' this are not carried over.
       _properties = New GroupProperties(_Group)
     End Set
   End Property

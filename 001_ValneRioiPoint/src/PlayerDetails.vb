@@ -54,9 +54,8 @@ Public Class PlayerDetails
             ' Assignments are written back only when the dialog returns OK and reports a change.
             ' Cancel or an unchanged edit keeps the tab's current list.
             If frmSetting.ShowDialog(Me) = Windows.Forms.DialogResult.OK AndAlso frmSetting.Changed Then
-                ' This flag is set through the type name, so it is shared by all players, not held
-                ' per instance.
-                PlayerProperties.AssignmentsChanged = True
+                ' The flag is this tab's own, so only this player's save sends the assignments.
+                ParentTab._properties.AssignmentsChanged = True
                 ParentTab._properties.Assignments = frmSetting.Assignments
             End If
         Catch ex As Exception

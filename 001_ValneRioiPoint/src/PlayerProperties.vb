@@ -13,8 +13,8 @@ Public Class PlayerProperties
 	Public Event Changed()
 
 	''' <summary>
-	''' Besides copying the player's settings, this rebuilds the shared hour tables and clears the
-	''' shared assignment flag, which affects every other instance.
+	''' Besides copying the player's settings, this rebuilds the shared hour tables and clears this
+	''' instance's assignment flag.
 	''' </summary>
 	Public Sub New(ByVal value As Player)
 		MyBase.New()
@@ -88,14 +88,13 @@ Public Class PlayerProperties
 		Me._PlaylistSignalSource = value.PlaylistSignalSource
 		Me._PlaylistSignalWait = value.PlaylistSignalWait
 
-		' This flag is shared, so constructing any PlayerProperties clears a pending assignment
-		' change for every instance. Create a new one only after the previous edit has been
-		' handled.
-		PlayerProperties.AssignmentsChanged = False
+		' Each instance holds its own flag, so another player's properties leave a pending
+		' assignment change alone.
+		AssignmentsChanged = False
 	End Sub
 
 	Public _player As Player
-	Public Shared AssignmentsChanged As Boolean
+	Public AssignmentsChanged As Boolean
 	Public Shared _playlists As Collection
 	Public Shared _tickers As Collection
 
@@ -617,11 +616,11 @@ Public Class PlayerProperties
 			f.Tickers = PlayerProperties._tickers
 			f.Assignments = col
 			' On cancel, the incoming value is returned unchanged. Only OK with a reported change
-			' sets the shared flag that the Assignments setter checks, and it is never cleared
-			' here.
+			' sets the edited instance's flag that the Assignments setter checks, and it is never
+			' cleared here.
 			If edSvc.ShowDialog(f) = System.Windows.Forms.DialogResult.OK Then
 				value = f.Assignments
-                If f.Changed Then PlayerProperties.AssignmentsChanged = True
+                If f.Changed Then context.Instance.AssignmentsChanged = True
 			End If
 			Return value
 		End Function
@@ -779,11 +778,11 @@ Public Class PlayerProperties
 			Return Me._Assignments
 		End Get
 		Set(ByVal Value As Collection)
-            ' Changed fires before the new collection is stored, so handlers that read Assignments
-            ' during the event still see the old one. The shared flag is not cleared here, so once
-            ' it is set, every later assignment raises Changed until the next constructor call.
-            If PlayerProperties.AssignmentsChanged = True Then RaiseEvent Changed()
+            ' The new collection is stored before Changed fires, so handlers that read Assignments
+            ' during the event see it. The flag is not cleared here, so once it is set, every later
+            ' assignment raises Changed until the tab saves.
             Me._Assignments = Value
+            If AssignmentsChanged = True Then RaiseEvent Changed()
 		End Set
 	End Property
 

@@ -383,9 +383,9 @@ Err_Handler:
             'SM18
             Server.EditPlayer(_clientid, CType(Player, IServer.Player))
             'SM18
-            If PlayerProperties.AssignmentsChanged Then
+            If _properties.AssignmentsChanged Then
                 Server.SaveAssignments(_clientid, 0, _player.DBID, _properties.Assignments)
-                PlayerProperties.AssignmentsChanged = False
+                _properties.AssignmentsChanged = False
             End If
             ' Reached only when both server calls succeed; otherwise the tab stays marked unsaved.
             Modified = False
