@@ -269,7 +269,8 @@ Public Class AssignmentEditor
     ''' </summary>
     Private Sub TimeLineRedraw(ByVal ass As ValneRio.IPoint.Server.Assignment, ByVal Deleted As Boolean)
         'Delete the existing row ******************************************************************
-        For Each ti As TimeLineItem In TimeLine.Items
+        ' A copy of the items is walked, since each deleted row leaves the bound items at once.
+        For Each ti As TimeLineItem In TimeLine.Items.Cast(Of TimeLineItem).ToArray
             Dim r As DataRow = CType(ti.DataRow, Data.DataRowView).Row
             If r.Item("DBID") = ass.DBID Then r.Delete()
         Next
@@ -704,7 +705,9 @@ Public Class AssignmentEditor
     End Sub
 
     Private Sub TimeLine_ItemRemoved(ByVal sender As Object, ByVal e As Janus.Windows.TimeLine.ItemEventArgs) Handles TimeLine.ItemRemoved
-        ' The Tag set in FormatTimeLineItems is the key, as a string.
+        ' The Tag set in FormatTimeLineItems is the key, as a string. Another bar of the same
+        ' assignment may already have removed it, along with all its bars.
+        If Not _Assignments.Contains(CStr(e.Item.Tag)) Then Exit Sub
         Dim ass As ValneRio.IPoint.Server.Assignment = CType(_Assignments.Item(CStr(e.Item.Tag)), Server.Assignment)
 
         If _Assignments.Contains(CStr(ass.DBID)) Then _Assignments.Remove(CStr(ass.DBID))
