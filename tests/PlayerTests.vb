@@ -226,9 +226,13 @@ Public Class PlayerTests
             _PlayerDeadAfter = 60
             f.OpenPlayerInfo("P1")
             Dim pt As PlayerTab = f.TabControlMain.SelectedTab
+            Control.CheckForIllegalCrossThreadCalls = True
             pt.AliveTimestamp = Date.UtcNow.AddSeconds(-(_PlayerSendAliveInterval + _PlayerDeadAfter + 1))
             Assert.False(Details(Of PlayerDetails)(pt).IsAlive)
+            ' The tab's sweep then shows it offline (on the window's thread).
+            Assert.True(WaitFor(Function() Details(Of PlayerDetails)(pt).lblPlaylistInfo1.Text = "Current playlist: None"))
         Finally
+            Control.CheckForIllegalCrossThreadCalls = False
             _PlayerDeadAfter = 60
             f.Close()
         End Try

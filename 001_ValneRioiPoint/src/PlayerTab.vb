@@ -90,6 +90,9 @@ Public Class PlayerTab
             _isModified = False
             _tmrInfo = New System.Timers.Timer
             With _tmrInfo
+                ' Each tick touches controls and the main window's thumbnail cache, so it runs on
+                ' the main window's thread.
+                .SynchronizingObject = ParentObject
                 .AutoReset = True
                 ' Liveness is checked every 5 seconds.
                 .Interval = 5000
