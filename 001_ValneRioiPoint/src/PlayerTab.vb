@@ -384,7 +384,11 @@ Err_Handler:
     Public Sub Save()
         Try
             'SM18
-            Server.EditPlayer(_clientid, CType(Player, IServer.Player))
+            Dim edited As Server.Player = Player
+            ' The getter returns Nothing once it has shown why a grid value could not be read; then
+            ' nothing is sent and the tab stays modified.
+            If edited Is Nothing Then Exit Sub
+            Server.EditPlayer(_clientid, CType(edited, IServer.Player))
             'SM18
             If _properties.AssignmentsChanged Then
                 Server.SaveAssignments(_clientid, 0, _player.DBID, _properties.Assignments)
