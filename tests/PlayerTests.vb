@@ -282,8 +282,8 @@ Public Class PlayerTests
         End Try
     End Sub
 
-    ' Active players only keeps the live tiles and adds a tile on a signal; All players and Refresh
-    ' rebuild every tile with its name.
+    ' Active players only keeps the live tiles, adds a tile on a signal and drops one that turns
+    ' inactive; All players and Refresh rebuild every tile with its name.
     <Fact>
     Public Sub ActiveOnlyShowsLivePlayersAndRefreshRebuildsAllTiles()
         Dim f As frmMain = Start()
@@ -296,6 +296,8 @@ Public Class PlayerTests
             Assert.Equal({"P1"}, Tiles(f))
             ServerHost.Execute("alive P2")
             Assert.True(WaitFor(Function() Tiles(f).Length = 2))
+            f.IsAliveChanged(Stored(f, "P1"), False)
+            Assert.Equal({"P2"}, Tiles(f))
             f.AllPlayersToolStripMenuItem.PerformClick()
             f.ToolStripMenuItem3.PerformClick()
             Assert.True(WaitFor(Function() Tiles(f).Length = 2))

@@ -153,7 +153,8 @@ Partial Public Class frmMain
                     End If
                 End If
             Else
-                If ShowPlayers = ShowPlayersMode.ShowActiveOnly AndAlso FlowLayoutPanel1.Controls.ContainsKey(Player.DBID) Then
+                ' Thumbnails are made with the DBID in their Tag and no Name, so they are found by Tag.
+                If ShowPlayers = ShowPlayersMode.ShowActiveOnly Then
                     For Each pct As PlayerThumbnail In FlowLayoutPanel1.Controls
                         If pct.Tag = Player.DBID Then
                             FlowLayoutPanel1.Controls.Remove(pct)
