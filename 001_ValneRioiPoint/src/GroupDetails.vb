@@ -88,6 +88,7 @@ Partial Public Class GroupDetails
 
                 End If
             End If
+            Form.Dispose()
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, modProductInfo.ccProgramName)

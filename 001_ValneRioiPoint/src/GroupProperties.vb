@@ -116,6 +116,7 @@ Public Class GroupProperties
           context.Instance.AssignmentsChanged = True
         End If
       End If
+      edForm.Dispose()
       Return value
     End Function
   End Class

@@ -58,6 +58,7 @@ Public Class PlayerDetails
                 ParentTab._properties.AssignmentsChanged = True
                 ParentTab._properties.Assignments = frmSetting.Assignments
             End If
+            frmSetting.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, modProductInfo.ccProgramName)
         End Try

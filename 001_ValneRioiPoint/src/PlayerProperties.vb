@@ -622,6 +622,7 @@ Public Class PlayerProperties
 				value = f.Assignments
                 If f.Changed Then context.Instance.AssignmentsChanged = True
 			End If
+			f.Dispose()
 			Return value
 		End Function
 

@@ -307,6 +307,7 @@ Public Class PlayerThumbnail
                 Me.Cursor = Cursors.WaitCursor
                 _server.SaveAssignments(_clientid, 0, _player.DBID, fassignments.Assignments)
             End If
+            fassignments.Dispose()
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
@@ -448,6 +449,7 @@ Public Class PlayerThumbnail
         Catch ex As Exception
             Dim str As String = "Error PlayerThumbnail tmrUpdate: " & ex.Message
             LogDebug(str)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
         End Try
     End Sub
 
