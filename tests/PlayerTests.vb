@@ -226,9 +226,13 @@ Public Class PlayerTests
             _PlayerDeadAfter = 60
             f.OpenPlayerInfo("P1")
             Dim pt As PlayerTab = f.TabControlMain.SelectedTab
+            Control.CheckForIllegalCrossThreadCalls = True
             pt.AliveTimestamp = Date.UtcNow.AddSeconds(-(_PlayerSendAliveInterval + _PlayerDeadAfter + 1))
             Assert.False(Details(Of PlayerDetails)(pt).IsAlive)
+            ' The tab's sweep then shows it offline (on the window's thread).
+            Assert.True(WaitFor(Function() Details(Of PlayerDetails)(pt).lblPlaylistInfo1.Text = "Current playlist: None"))
         Finally
+            Control.CheckForIllegalCrossThreadCalls = False
             _PlayerDeadAfter = 60
             f.Close()
         End Try
@@ -278,8 +282,8 @@ Public Class PlayerTests
         End Try
     End Sub
 
-    ' Active players only keeps the live tiles and adds a tile on a signal; All players and Refresh
-    ' rebuild every tile with its name.
+    ' Active players only keeps the live tiles, adds a tile on a signal and drops one that turns
+    ' inactive; All players and Refresh rebuild every tile with its name.
     <Fact>
     Public Sub ActiveOnlyShowsLivePlayersAndRefreshRebuildsAllTiles()
         Dim f As frmMain = Start()
@@ -292,6 +296,8 @@ Public Class PlayerTests
             Assert.Equal({"P1"}, Tiles(f))
             ServerHost.Execute("alive P2")
             Assert.True(WaitFor(Function() Tiles(f).Length = 2))
+            f.IsAliveChanged(Stored(f, "P1"), False)
+            Assert.Equal({"P2"}, Tiles(f))
             f.AllPlayersToolStripMenuItem.PerformClick()
             f.ToolStripMenuItem3.PerformClick()
             Assert.True(WaitFor(Function() Tiles(f).Length = 2))
@@ -330,6 +336,57 @@ Public Class PlayerTests
             gt.Save()
             Assert.Equal({"P1", "P2"}, f._server.GroupPlayers(_clientid, g.DBID).Cast(Of IServer.GroupPlayer).Select(Function(x) x.Player).OrderBy(Function(s) s))
         Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Assignment edits belong to their tab: opening or saving another player's or group's tab
+    ' neither drops nor takes them, and the tab's Changed listener already reads the new list.
+    <Fact>
+    Public Sub AssignmentEditsAreSavedByTheirOwnTab()
+        Dim f As frmMain = Start()
+        Try
+            _ShowWarningPlayerModified = False
+            NewPlayer(f, "P1")
+            NewPlayer(f, "P2")
+            f._server.AddPlaylist(_clientid, New IServer.Playlist With {.Name = "A1", .Type = IServer.PlaylistType.Audio})
+            f._server.AddGroup(_clientid, New IServer.Group With {.Name = "G1"})
+            f._server.AddGroup(_clientid, New IServer.Group With {.Name = "G2"})
+            Assert.True(WaitFor(Function() f.tvPlayers.Nodes.Count = 4))
+            Dim addAudio = Sub(ed As AssignmentEditor)
+                               Answer(Of PlaylistAssignment)(Sub(d) d.btnOK.PerformClick())
+                               ed.NewAudioPlaylistToolStripMenuItem.PerformClick()
+                               ed.btnOK.PerformClick()
+                           End Sub
+            Dim owners = Function() String.Join(" ", f._server.Assignments(_clientid).Cast(Of IServer.Assignment).Select(Function(a) a.Player & a.Group))
+
+            f.OpenPlayerInfo("P1")
+            Dim first As PlayerTab = f.TabControlMain.SelectedTab
+            Dim seen As Integer = -1
+            AddHandler first._properties.Changed, Sub() seen = first._properties.Assignments.Count
+            Answer(addAudio)
+            Details(Of PlayerDetails)(first).ToolStripMenuItemAssignments.PerformClick()
+            Assert.Equal(1, seen)
+            f.OpenPlayerInfo("P2")
+            Dim second As PlayerTab = f.TabControlMain.SelectedTab
+            second._properties.Description = "b"
+            second.Save()
+            first.Save()
+            Assert.Equal("P1", owners())
+
+            Dim groups = f.tvPlayers.Nodes.Cast(Of TreeNode).Where(Function(n) TypeOf n.Tag Is IServer.Group).OrderBy(Function(n) n.Text).ToList
+            f.tvPlayers.SelectedNode = groups(0)
+            f.ToolStripPlayersOpen.PerformClick()
+            Dim gt As GroupTab = f.TabControlMain.SelectedTab
+            Answer(addAudio)
+            Details(Of GroupDetails)(gt).ToolStripMenuItemAssignments.PerformClick()
+            f.tvPlayers.SelectedNode = groups(1)
+            f.ToolStripPlayersOpen.PerformClick()
+            gt.Save()
+            Assert.Equal("P1 G1", owners())
+        Finally
+            _ShowWarningPlayerModified = True
+            f.TabControlMain.TabPages.Clear() ' no save question on a failed run
             f.Close()
         End Try
     End Sub

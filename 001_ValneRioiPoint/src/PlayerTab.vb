@@ -90,6 +90,9 @@ Public Class PlayerTab
             _isModified = False
             _tmrInfo = New System.Timers.Timer
             With _tmrInfo
+                ' Each tick touches controls and the main window's thumbnail cache, so it runs on
+                ' the main window's thread.
+                .SynchronizingObject = ParentObject
                 .AutoReset = True
                 ' Liveness is checked every 5 seconds.
                 .Interval = 5000
@@ -381,11 +384,15 @@ Err_Handler:
     Public Sub Save()
         Try
             'SM18
-            Server.EditPlayer(_clientid, CType(Player, IServer.Player))
+            Dim edited As Server.Player = Player
+            ' The getter returns Nothing once it has shown why a grid value could not be read; then
+            ' nothing is sent and the tab stays modified.
+            If edited Is Nothing Then Exit Sub
+            Server.EditPlayer(_clientid, CType(edited, IServer.Player))
             'SM18
-            If PlayerProperties.AssignmentsChanged Then
+            If _properties.AssignmentsChanged Then
                 Server.SaveAssignments(_clientid, 0, _player.DBID, _properties.Assignments)
-                PlayerProperties.AssignmentsChanged = False
+                _properties.AssignmentsChanged = False
             End If
             ' Reached only when both server calls succeed; otherwise the tab stays marked unsaved.
             Modified = False
