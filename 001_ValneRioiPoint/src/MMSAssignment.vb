@@ -300,7 +300,8 @@ Public Class MMSAssignment
             ' Check time settings
             Dim DTTimeFrom As Date = MaskedTextBoxTimeFrom.Text
             ' The time boxes are checked even when All day is ticked, so they must still hold
-            ' valid text. A conversion failure above lands in the Catch below.
+            ' valid text. A conversion failure above lands in the Catch below, which warns and keeps
+            ' the dialog open.
             Dim TSTimeFrom As New TimeSpan(DTTimeFrom.Hour, DTTimeFrom.Minute, DTTimeFrom.Second)
             Dim DTTimeTo As Date = MaskedTextBoxTimeTo.Text
             Dim TSTimeTo As New TimeSpan(DTTimeTo.Hour, DTTimeTo.Minute, DTTimeTo.Second)
@@ -322,7 +323,8 @@ Public Class MMSAssignment
             DialogResult = System.Windows.Forms.DialogResult.OK
         Catch ex As Exception
             If Not ex Is Nothing Then
-                Throw New Exception("Error occured: " & ex.Message)
+                MsgBox("Error occured: " & ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
+                DialogResult = System.Windows.Forms.DialogResult.None
             End If
         End Try
     End Sub

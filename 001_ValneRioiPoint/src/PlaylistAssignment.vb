@@ -229,7 +229,7 @@ Public Class PlaylistAssignment
                 Exit Sub
             End If
             ' The implicit String-to-Date conversion throws on text that is not a time, and the
-            ' Catch below turns that into a new exception.
+            ' Catch below warns and keeps the dialog open.
             Dim dt As Date = MaskedTextBoxTimeFrom.Text
             Dim tsFrom As New TimeSpan(dt.Hour, dt.Minute, dt.Second)
             dt = MaskedTextBoxTimeTo.Text
@@ -250,7 +250,8 @@ Public Class PlaylistAssignment
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
             If Not (ex Is Nothing) Then
-                Throw New Exception("Error occured: " & ex.Message)
+                MsgBox("Error occured: " & ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
+                Me.DialogResult = Windows.Forms.DialogResult.None
             Else
                 Exit Sub
             End If

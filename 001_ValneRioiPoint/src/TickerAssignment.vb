@@ -279,7 +279,7 @@ Public Class TickerAssignment
             End If
 
             ' Times are parsed even when All day is checked, so the boxes must still hold valid
-            ' text. A parse failure is rethrown as a new Exception that carries only the message.
+            ' text. A parse failure lands in the Catch, which warns and keeps the dialog open.
             Dim tempDate As Date = CDate(MaskedTextBoxTimeFrom.Text)
             Dim timTimeFrom As New TimeSpan(tempDate.Hour, tempDate.Minute, tempDate.Second)
             tempDate = CDate(MaskedTextBoxTimeTo.Text)
@@ -304,7 +304,8 @@ Public Class TickerAssignment
             Me.DialogResult = DialogResult.OK
         Catch ex As Exception
             If Not ex Is Nothing Then
-                Throw New Exception("Error occured: " + ex.Message)
+                MsgBox("Error occured: " + ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
+                Me.DialogResult = DialogResult.None
             End If
         End Try
     End Sub

@@ -328,8 +328,8 @@ Public Class VideoSignalAssignment
             End If
 
             Dim timeLocal As Date
-            ' A text that does not convert to a Date throws here, and the Catch below rethrows it
-            ' as a new Exception.
+            ' A text that does not convert to a Date throws here, and the Catch below warns and
+            ' keeps the dialog open.
             timeLocal = CType(Me.MaskedTextBoxTimeFrom.Text, Date)
             Dim timeFrom As TimeSpan = New TimeSpan(timeLocal.Hour, timeLocal.Minute, timeLocal.Second)
             timeLocal = CType(Me.MaskedTextBoxTimeTo.Text, Date)
@@ -350,7 +350,8 @@ Public Class VideoSignalAssignment
             End If
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
-            Throw New Exception("Error occured: " & ex.Message)
+            MsgBox("Error occured: " & ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
+            Me.DialogResult = Windows.Forms.DialogResult.None
         End Try
     End Sub
 
