@@ -106,9 +106,9 @@ Public Class MMSAssignment
                     .TimeTo = New TimeSpan(DTTimeTo.Hour, DTTimeTo.Minute, DTTimeTo.Second)
                 End If
 
-                ' Must mirror the setter's mapping. The checkbox labels come from the system's
-                ' first weekday, so CheckBoxDay1 is Monday when the week starts on Monday;
-                ' otherwise the boxes are read as Sunday first.
+                ' Must mirror the setter's mapping. The checkbox labels are set in New the same
+                ' way: CheckBoxDay1 is Monday when the system's week starts on Monday; otherwise
+                ' the boxes are labelled and read Sunday first.
                 If Globalization.DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday Then
                     .Mondays = CheckBoxDay1.Checked
                     .Tuesdays = CheckBoxDay2.Checked
@@ -365,15 +365,16 @@ Public Class MMSAssignment
         ComboBoxPriority.Items.Add(Server.PlaylistPriority.Highest)
         ComboBoxPriority.SelectedItem = Server.PlaylistPriority.Normal
 
-        ' Day1 is the system's first weekday, which decides the mapping in the Assignment
-        ' property.
-        CheckBoxDay1.Text = WeekdayName(1, False, FirstDayOfWeek.System)
-        CheckBoxDay2.Text = WeekdayName(2, False, FirstDayOfWeek.System)
-        CheckBoxDay3.Text = WeekdayName(3, False, FirstDayOfWeek.System)
-        CheckBoxDay4.Text = WeekdayName(4, False, FirstDayOfWeek.System)
-        CheckBoxDay5.Text = WeekdayName(5, False, FirstDayOfWeek.System)
-        CheckBoxDay6.Text = WeekdayName(6, False, FirstDayOfWeek.System)
-        CheckBoxDay7.Text = WeekdayName(7, False, FirstDayOfWeek.System)
+        ' Day1 is Monday when the system's week starts on Monday, else Sunday, as the Assignment
+        ' property maps the boxes.
+        Dim firstDay As FirstDayOfWeek = If(Globalization.DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday, FirstDayOfWeek.Monday, FirstDayOfWeek.Sunday)
+        CheckBoxDay1.Text = WeekdayName(1, False, firstDay)
+        CheckBoxDay2.Text = WeekdayName(2, False, firstDay)
+        CheckBoxDay3.Text = WeekdayName(3, False, firstDay)
+        CheckBoxDay4.Text = WeekdayName(4, False, firstDay)
+        CheckBoxDay5.Text = WeekdayName(5, False, firstDay)
+        CheckBoxDay6.Text = WeekdayName(6, False, firstDay)
+        CheckBoxDay7.Text = WeekdayName(7, False, firstDay)
 
         CheckBoxDay1.Checked = True
         CheckBoxDay2.Checked = True

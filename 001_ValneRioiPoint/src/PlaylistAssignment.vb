@@ -110,9 +110,8 @@ Public Class PlaylistAssignment
                     dt = MaskedTextBoxTimeTo.Text
                     .TimeTo = New TimeSpan(dt.Hour, dt.Minute, dt.Second)
                 End If
-                ' The day check boxes are labelled in the system's week order. With Monday first,
-                ' box 1 is Monday; in any other case box 1 is taken as Sunday. The setter below
-                ' must keep the same mapping.
+                ' The day check boxes are labelled Monday first when the system's week starts on
+                ' Monday, else Sunday first (see New). The setter below must keep the same mapping.
                 If System.Globalization.DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday Then
                     .Mondays = CheckBoxDay1.Checked
                     .Tuesdays = CheckBoxDay2.Checked
@@ -293,13 +292,16 @@ Public Class PlaylistAssignment
         ComboBoxPriority.Items.Add(PlaylistPriority.Normal)
         ' Items are added in the order that the Assignment setter's priority offset indexes into.
         ComboBoxPriority.SelectedItem = PlaylistPriority.High
-        CheckBoxDay1.Text = WeekdayName(1, False, FirstDayOfWeek.System)
-        CheckBoxDay2.Text = WeekdayName(2, False, FirstDayOfWeek.System)
-        CheckBoxDay3.Text = WeekdayName(3, False, FirstDayOfWeek.System)
-        CheckBoxDay4.Text = WeekdayName(4, False, FirstDayOfWeek.System)
-        CheckBoxDay5.Text = WeekdayName(5, False, FirstDayOfWeek.System)
-        CheckBoxDay6.Text = WeekdayName(6, False, FirstDayOfWeek.System)
-        CheckBoxDay7.Text = WeekdayName(7, False, FirstDayOfWeek.System)
+        ' Monday first when the system's week starts on Monday, else Sunday first: the order the
+        ' Assignment property reads and writes the boxes in.
+        Dim firstDay As FirstDayOfWeek = If(System.Globalization.DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday, FirstDayOfWeek.Monday, FirstDayOfWeek.Sunday)
+        CheckBoxDay1.Text = WeekdayName(1, False, firstDay)
+        CheckBoxDay2.Text = WeekdayName(2, False, firstDay)
+        CheckBoxDay3.Text = WeekdayName(3, False, firstDay)
+        CheckBoxDay4.Text = WeekdayName(4, False, firstDay)
+        CheckBoxDay5.Text = WeekdayName(5, False, firstDay)
+        CheckBoxDay6.Text = WeekdayName(6, False, firstDay)
+        CheckBoxDay7.Text = WeekdayName(7, False, firstDay)
         ' All days start checked, because OK requires at least one.
         CheckBoxDay1.Checked = True
         CheckBoxDay2.Checked = True

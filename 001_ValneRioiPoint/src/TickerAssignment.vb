@@ -31,13 +31,16 @@ Public Class TickerAssignment
         MaskedTextBoxTimeFrom.Text = "08:00"
         MaskedTextBoxTimeTo.Text = "18:00"
 
-        CheckBoxDay1.Text = WeekdayName(1, , FirstDayOfWeek.System)
-        CheckBoxDay2.Text = WeekdayName(2, , FirstDayOfWeek.System)
-        CheckBoxDay3.Text = WeekdayName(3, , FirstDayOfWeek.System)
-        CheckBoxDay4.Text = WeekdayName(4, , FirstDayOfWeek.System)
-        CheckBoxDay5.Text = WeekdayName(5, , FirstDayOfWeek.System)
-        CheckBoxDay6.Text = WeekdayName(6, , FirstDayOfWeek.System)
-        CheckBoxDay7.Text = WeekdayName(7, , FirstDayOfWeek.System)
+        ' Monday first when the system's week starts on Monday, else Sunday first, as the
+        ' Assignment property maps the boxes.
+        Dim firstDay As FirstDayOfWeek = If(DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday, FirstDayOfWeek.Monday, FirstDayOfWeek.Sunday)
+        CheckBoxDay1.Text = WeekdayName(1, , firstDay)
+        CheckBoxDay2.Text = WeekdayName(2, , firstDay)
+        CheckBoxDay3.Text = WeekdayName(3, , firstDay)
+        CheckBoxDay4.Text = WeekdayName(4, , firstDay)
+        CheckBoxDay5.Text = WeekdayName(5, , firstDay)
+        CheckBoxDay6.Text = WeekdayName(6, , firstDay)
+        CheckBoxDay7.Text = WeekdayName(7, , firstDay)
 
         CheckBoxDay1.Checked = True
         CheckBoxDay2.Checked = True
@@ -165,9 +168,9 @@ Public Class TickerAssignment
                     .TimeTo = New TimeSpan(tempTime.Hour, tempTime.Minute, tempTime.Second)
                 End If
 
-                ' Day1 is labelled with the system's first weekday. When that is Monday, Day1 to
-                ' Day7 map to Monday to Sunday. Otherwise Day1 is read as Sunday and Day2 to Day7
-                ' as Monday to Saturday. The setter below must use the same mapping.
+                ' When the system's week starts on Monday, Day1 to Day7 are labelled and map to
+                ' Monday to Sunday. Otherwise Day1 is Sunday and Day2 to Day7 are Monday to
+                ' Saturday. New labels them and the setter below maps them the same way.
                 If DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday Then
                     .Mondays = CBool(CheckBoxDay1.Checked)
                     .Tuesdays = CBool(CheckBoxDay2.Checked)

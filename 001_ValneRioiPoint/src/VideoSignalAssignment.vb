@@ -121,9 +121,8 @@ Public Class VideoSignalAssignment
                     .TimeTo = New TimeSpan(timeLocal.Hour, timeLocal.Minute, timeLocal.Second)
                 End If
 
-                ' The boxes are labelled in New from the system's first weekday. When the week
-                ' starts on Monday, box 1 is Monday. Otherwise box 1 is taken as Sunday. This
-                ' mapping must match the one in the setter.
+                ' The boxes are labelled in New Monday first when the system's week starts on
+                ' Monday, else Sunday first. This mapping must match the one in the setter.
                 If Globalization.DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday Then
                     .Mondays = Me.CheckBoxDay1.Checked
                     .Tuesdays = Me.CheckBoxDay2.Checked
@@ -381,14 +380,16 @@ Public Class VideoSignalAssignment
         Me.MaskedTextBoxTimeFrom.Text = "08:00"
         Me.MaskedTextBoxTimeTo.Text = "18:00"
 
-        ' Box 1 gets the system's first weekday, e.g. Sunday on a Sunday-first culture.
-        Me.CheckBoxDay1.Text = WeekdayName(1, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay2.Text = WeekdayName(2, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay3.Text = WeekdayName(3, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay4.Text = WeekdayName(4, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay5.Text = WeekdayName(5, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay6.Text = WeekdayName(6, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay7.Text = WeekdayName(7, False, FirstDayOfWeek.System)
+        ' Box 1 is Monday when the system's week starts on Monday, else Sunday, as the Assignment
+        ' property maps the boxes.
+        Dim firstDay As FirstDayOfWeek = If(Globalization.DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday, FirstDayOfWeek.Monday, FirstDayOfWeek.Sunday)
+        Me.CheckBoxDay1.Text = WeekdayName(1, False, firstDay)
+        Me.CheckBoxDay2.Text = WeekdayName(2, False, firstDay)
+        Me.CheckBoxDay3.Text = WeekdayName(3, False, firstDay)
+        Me.CheckBoxDay4.Text = WeekdayName(4, False, firstDay)
+        Me.CheckBoxDay5.Text = WeekdayName(5, False, firstDay)
+        Me.CheckBoxDay6.Text = WeekdayName(6, False, firstDay)
+        Me.CheckBoxDay7.Text = WeekdayName(7, False, firstDay)
 
         ' All days start checked, so the at-least-one-day rule in btnOK_Click passes untouched.
         Me.CheckBoxDay1.Checked = True
