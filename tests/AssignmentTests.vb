@@ -202,6 +202,47 @@ Public Class AssignmentTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DialogsKeepTheDaysAsLabelledOnASaturdayWeekAndWarnOnATimeThatDoesNotConvert()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim week = CType(Globalization.CultureInfo.GetCultureInfo("en-US").Clone(), Globalization.CultureInfo)
+        week.DateTimeFormat.FirstDayOfWeek = DayOfWeek.Saturday
+        Dim channels As SortedList = _TelevisionChannels
+        Threading.Thread.CurrentThread.CurrentCulture = week
+        Try
+            For Each d As Object In {New PlaylistAssignment With {.Playlists = New Collection From {New Playlist With {.Name = "V1"}}},
+                                     New TickerAssignment, New VideoSignalAssignment, New MMSAssignment}
+                d.Player = New Player With {.Name = "P1"}
+                ' No television channels set up; set just before use, as an earlier test's late settings notice may fill it.
+                _TelevisionChannels = New SortedList
+                d.Assignment = New Assignment With {.Playlist = "V1", .MMSChannel = "mms://localhost/live", .MMSMode = 1, .TVChannel = 7,
+                    .Priority = If(TypeOf d Is MMSAssignment, 177, 102), .Saturdays = True, .DateFrom = Today, .DateTo = Today,
+                    .TimeFrom = New TimeSpan(8, 0, 0), .TimeTo = New TimeSpan(18, 0, 0)}
+                Dim boxes = Enumerable.Range(1, 7).Select(Function(i) CType(d.Controls.Find("CheckBoxDay" & i, True)(0), CheckBox)).ToList()
+                Assert.Equal("Saturday", boxes.Single(Function(b) b.Checked).Text)
+                boxes.Single(Function(b) b.Text = "Sunday").Checked = True
+                Dim a As Assignment = d.Assignment
+                Assert.Equal("True|True|False|7", String.Join("|", a.Saturdays, a.Sundays, a.Mondays, a.TVChannel))
+
+                d.Show()
+                Dim timeTo As Control = d.Controls.Find("MaskedTextBoxTimeTo", True)(0)
+                Try
+                    timeTo.Text = "25:00"
+                    Dim texts = AnswerMessage(DialogResult.OK)
+                    CType(d.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                    Assert.StartsWith("Error occured: ", texts.Single())
+                    Assert.Equal(DialogResult.None, d.DialogResult)
+                Finally
+                    timeTo.Text = "18:00" ' else closing warns of the box's own time
+                    d.Close()
+                End Try
+            Next
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            _TelevisionChannels = channels
+        End Try
+    End Sub
+
     ' Helpers.
 
     ''' <summary>Player P1, video playlist V1, audio playlist A1 and ticker T1 on the server, shown in the window.</summary>

@@ -93,7 +93,7 @@ Public Class VideoSignalAssignment
                 End If
                 .Priority = 200
                 .Type = 3
-                .TVChannel = getTVChannel(Me.ComboboxTVChannel.SelectedItem)
+                If Me.ComboboxTVChannel.SelectedIndex <> -1 Then .TVChannel = getTVChannel(Me.ComboboxTVChannel.SelectedItem)
                 ' In full screen the position and size fields are left as they were, not cleared.
                 If Me.RadioButtonFullScreen.Checked Then
                     .TVMode = 1 'Full screen
@@ -165,7 +165,9 @@ Public Class VideoSignalAssignment
             ' still rebuilt.
             If value IsNot Nothing Then
                 'set items
-                If (value.TVChannel >= getTVChannel(Me.ComboboxTVChannel.Items(0))) And (value.TVChannel <= getTVChannel(Me.ComboboxTVChannel.Items(Me.ComboboxTVChannel.Items.Count - 1))) Then
+                If Me.ComboboxTVChannel.Items.Count = 0 Then
+                    ' No channels are set up: nothing to select, and the getter keeps the channel.
+                ElseIf (value.TVChannel >= getTVChannel(Me.ComboboxTVChannel.Items(0))) And (value.TVChannel <= getTVChannel(Me.ComboboxTVChannel.Items(Me.ComboboxTVChannel.Items.Count - 1))) Then
                     ' The range test above compares against the first and last items, so it relies
                     ' on the list being ordered by number. Outside that range the first channel is
                     ' chosen. A number inside the range with no matching item leaves nothing
