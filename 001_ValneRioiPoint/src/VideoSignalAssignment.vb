@@ -93,7 +93,7 @@ Public Class VideoSignalAssignment
                 End If
                 .Priority = 200
                 .Type = 3
-                .TVChannel = getTVChannel(Me.ComboboxTVChannel.SelectedItem)
+                If Me.ComboboxTVChannel.SelectedIndex <> -1 Then .TVChannel = getTVChannel(Me.ComboboxTVChannel.SelectedItem)
                 ' In full screen the position and size fields are left as they were, not cleared.
                 If Me.RadioButtonFullScreen.Checked Then
                     .TVMode = 1 'Full screen
@@ -121,9 +121,8 @@ Public Class VideoSignalAssignment
                     .TimeTo = New TimeSpan(timeLocal.Hour, timeLocal.Minute, timeLocal.Second)
                 End If
 
-                ' The boxes are labelled in New from the system's first weekday. When the week
-                ' starts on Monday, box 1 is Monday. Otherwise box 1 is taken as Sunday. This
-                ' mapping must match the one in the setter.
+                ' The boxes are labelled in New Monday first when the system's week starts on
+                ' Monday, else Sunday first. This mapping must match the one in the setter.
                 If Globalization.DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday Then
                     .Mondays = Me.CheckBoxDay1.Checked
                     .Tuesdays = Me.CheckBoxDay2.Checked
@@ -166,7 +165,9 @@ Public Class VideoSignalAssignment
             ' still rebuilt.
             If value IsNot Nothing Then
                 'set items
-                If (value.TVChannel >= getTVChannel(Me.ComboboxTVChannel.Items(0))) And (value.TVChannel <= getTVChannel(Me.ComboboxTVChannel.Items(Me.ComboboxTVChannel.Items.Count - 1))) Then
+                If Me.ComboboxTVChannel.Items.Count = 0 Then
+                    ' No channels are set up: nothing to select, and the getter keeps the channel.
+                ElseIf (value.TVChannel >= getTVChannel(Me.ComboboxTVChannel.Items(0))) And (value.TVChannel <= getTVChannel(Me.ComboboxTVChannel.Items(Me.ComboboxTVChannel.Items.Count - 1))) Then
                     ' The range test above compares against the first and last items, so it relies
                     ' on the list being ordered by number. Outside that range the first channel is
                     ' chosen. A number inside the range with no matching item leaves nothing
@@ -328,8 +329,8 @@ Public Class VideoSignalAssignment
             End If
 
             Dim timeLocal As Date
-            ' A text that does not convert to a Date throws here, and the Catch below rethrows it
-            ' as a new Exception.
+            ' A text that does not convert to a Date throws here, and the Catch below warns and
+            ' keeps the dialog open.
             timeLocal = CType(Me.MaskedTextBoxTimeFrom.Text, Date)
             Dim timeFrom As TimeSpan = New TimeSpan(timeLocal.Hour, timeLocal.Minute, timeLocal.Second)
             timeLocal = CType(Me.MaskedTextBoxTimeTo.Text, Date)
@@ -350,7 +351,8 @@ Public Class VideoSignalAssignment
             End If
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
-            Throw New Exception("Error occured: " & ex.Message)
+            MsgBox("Error occured: " & ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
+            Me.DialogResult = Windows.Forms.DialogResult.None
         End Try
     End Sub
 
@@ -380,14 +382,16 @@ Public Class VideoSignalAssignment
         Me.MaskedTextBoxTimeFrom.Text = "08:00"
         Me.MaskedTextBoxTimeTo.Text = "18:00"
 
-        ' Box 1 gets the system's first weekday, e.g. Sunday on a Sunday-first culture.
-        Me.CheckBoxDay1.Text = WeekdayName(1, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay2.Text = WeekdayName(2, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay3.Text = WeekdayName(3, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay4.Text = WeekdayName(4, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay5.Text = WeekdayName(5, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay6.Text = WeekdayName(6, False, FirstDayOfWeek.System)
-        Me.CheckBoxDay7.Text = WeekdayName(7, False, FirstDayOfWeek.System)
+        ' Box 1 is Monday when the system's week starts on Monday, else Sunday, as the Assignment
+        ' property maps the boxes.
+        Dim firstDay As FirstDayOfWeek = If(Globalization.DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday, FirstDayOfWeek.Monday, FirstDayOfWeek.Sunday)
+        Me.CheckBoxDay1.Text = WeekdayName(1, False, firstDay)
+        Me.CheckBoxDay2.Text = WeekdayName(2, False, firstDay)
+        Me.CheckBoxDay3.Text = WeekdayName(3, False, firstDay)
+        Me.CheckBoxDay4.Text = WeekdayName(4, False, firstDay)
+        Me.CheckBoxDay5.Text = WeekdayName(5, False, firstDay)
+        Me.CheckBoxDay6.Text = WeekdayName(6, False, firstDay)
+        Me.CheckBoxDay7.Text = WeekdayName(7, False, firstDay)
 
         ' All days start checked, so the at-least-one-day rule in btnOK_Click passes untouched.
         Me.CheckBoxDay1.Checked = True
