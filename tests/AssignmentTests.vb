@@ -237,6 +237,8 @@ Public Class AssignmentTests
                     d.Close()
                 End Try
             Next
+            ' The editor's bar tooltip names the days the same way.
+            Assert.EndsWith("on Saturday", Invoke(New AssignmentEditor, "SetToolTip", New Assignment With {.Saturdays = True}))
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = culture
             _TelevisionChannels = channels

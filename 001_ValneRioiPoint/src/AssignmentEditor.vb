@@ -875,8 +875,8 @@ Public Class AssignmentEditor
         If Not (ass.Mondays And ass.Tuesdays And ass.Wednesdays And ass.Thursdays And ass.Fridays And ass.Saturdays And ass.Sundays) Then
             tooltip += "on "
             Dim on_days As String = ""
-            ' Days are listed in the culture's week order. WeekdayName index 1 is the system's
-            ' first day. With Monday first, Mondays and Fridays give "on Monday, Friday".
+            ' Days are listed Monday first when the system's week starts on Monday, else Sunday
+            ' first. With Monday first, Mondays and Fridays give "on Monday, Friday".
             If DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday Then
                 If ass.Mondays Then on_days += WeekdayName(1, , FirstDayOfWeek.System) & ", "
                 If ass.Tuesdays Then on_days += WeekdayName(2, , FirstDayOfWeek.System) & ", "
@@ -886,13 +886,13 @@ Public Class AssignmentEditor
                 If ass.Saturdays Then on_days += WeekdayName(6, , FirstDayOfWeek.System) & ", "
                 If ass.Sundays Then on_days += WeekdayName(7, , FirstDayOfWeek.System) & ", "
             Else
-                If ass.Sundays Then on_days += WeekdayName(1, , FirstDayOfWeek.System) & ", "
-                If ass.Mondays Then on_days += WeekdayName(2, , FirstDayOfWeek.System) & ", "
-                If ass.Tuesdays Then on_days += WeekdayName(3, , FirstDayOfWeek.System) & ", "
-                If ass.Wednesdays Then on_days += WeekdayName(4, , FirstDayOfWeek.System) & ", "
-                If ass.Thursdays Then on_days += WeekdayName(5, , FirstDayOfWeek.System) & ", "
-                If ass.Fridays Then on_days += WeekdayName(6, , FirstDayOfWeek.System) & ", "
-                If ass.Saturdays Then on_days += WeekdayName(7, , FirstDayOfWeek.System) & ", "
+                If ass.Sundays Then on_days += WeekdayName(1, , FirstDayOfWeek.Sunday) & ", "
+                If ass.Mondays Then on_days += WeekdayName(2, , FirstDayOfWeek.Sunday) & ", "
+                If ass.Tuesdays Then on_days += WeekdayName(3, , FirstDayOfWeek.Sunday) & ", "
+                If ass.Wednesdays Then on_days += WeekdayName(4, , FirstDayOfWeek.Sunday) & ", "
+                If ass.Thursdays Then on_days += WeekdayName(5, , FirstDayOfWeek.Sunday) & ", "
+                If ass.Fridays Then on_days += WeekdayName(6, , FirstDayOfWeek.Sunday) & ", "
+                If ass.Saturdays Then on_days += WeekdayName(7, , FirstDayOfWeek.Sunday) & ", "
             End If
             ' Drops the trailing separator after the last day.
             If on_days.EndsWith(", ") Then on_days = on_days.Substring(0, Len(on_days) - 2)
