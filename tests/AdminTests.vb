@@ -122,14 +122,17 @@ Public Class AdminTests
             AddPlayers(f, "P1", "P2")
             ServerHost.Execute("alive P1")
             Assert.True(WaitFor(Function() f.PlayerIsAlive("P1")))
-            Dim players As New List(Of String), texts As List(Of String) = Nothing
+            Dim players As New List(Of String), texts As List(Of String) = Nothing, offThread As Boolean
             Answer(Of frmSoftwareDistribution)(Sub(w)
                                                    ToPlayersPage(w, folder)
                                                    players.AddRange(w.chlbP4SelectedPlayers.Items.Cast(Of String))
+                                                   ' The report table, bound to the grid, changes on the wizard's thread only.
+                                                   AddHandler w.DataGridView1.DataSourceChanged, Sub() AddHandler CType(w.DataGridView1.DataSource, DataTable).ColumnChanged, Sub() offThread = offThread Or w.InvokeRequired
                                                    texts = RunToEnd(w)
                                                End Sub)
             f.ButtonCommandDistributeNewSoftware.PerformClick()
             Assert.Equal({"P1"}, players)
+            Assert.False(offThread)
             Assert.Equal("Distribution completed without errors.", texts(0))
             Assert.True(IO.File.Exists(Path.Combine(Server.PlayerFolder("P1"), "bin", "a.dll")))
             Assert.False(IO.File.Exists(Path.Combine(Server.PlayerFolder("P1"), "config.xml")))
@@ -307,6 +310,34 @@ Public Class AdminTests
         Finally
             f.Close()
             Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DistributionStopsWhenCancelled()
+        Dim f As frmMain = Ready()
+        Dim folder As String = NewSoftwareFolder()
+        Try
+            AddPlayers(f, "P1", "P2")
+            ServerHost.Execute("alive P1") : ServerHost.Execute("alive P2")
+            Assert.True(WaitFor(Function() f.PlayerIsAlive("P1") AndAlso f.PlayerIsAlive("P2")))
+            Dim w As frmSoftwareDistribution = Nothing
+            Answer(Of frmSoftwareDistribution)(Sub(d)
+                                                   w = d
+                                                   ToPlayersPage(d, folder)
+                                                   d.btnP4Select.PerformClick() : d.btnNext.PerformClick()
+                                                   d.btnRun.PerformClick() : d.btnCancel.PerformClick()
+                                               End Sub)
+            f.ButtonCommandDistributeNewSoftware.PerformClick()
+            Assert.True(WaitFor(Function() Not w.BackgroundWorker1.IsBusy, 5))
+            Assert.False(IO.File.Exists(Path.Combine(Server.PlayerFolder("P2"), "bin", "a.dll")))
+            Assert.DoesNotContain("Restart of the software", f.OutputServerApplication.TextBox1.Text)
+        Finally
+            f.Close()
+            Directory.Delete(folder, True)
+            For Each p As String In {"P1", "P2"}
+                If Directory.Exists(Server.PlayerFolder(p)) Then Directory.Delete(Server.PlayerFolder(p), True)
+            Next
         End Try
     End Sub
 

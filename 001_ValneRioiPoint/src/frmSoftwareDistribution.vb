@@ -349,7 +349,11 @@ Public Class frmSoftwareDistribution
         Dim en As IEnumerator
         Dim enf As IEnumerator
         Dim dr As DataRow
+        Dim folder As String = Nothing
 
+        ' This runs on a worker thread. The controls and the table bound to the grid belong to the
+        ' window thread, so each step that touches them is handed to it with Invoke, through
+        ' ParentObject: Cancel closes this dialog, and its window is gone before the worker stops.
         Try
 
             en = _htcomputers.GetEnumerator
@@ -359,6 +363,7 @@ Public Class frmSoftwareDistribution
             ' Completed event suppressed.
             _completionSignaled = False
             _nbrErrors = 0
+            ParentObject.Invoke(New MethodInvoker(Sub() folder = txtP2SelectedFolder.Text))
 
             Do While en.MoveNext
 
@@ -367,13 +372,15 @@ Public Class frmSoftwareDistribution
                     ' Rows were built in SetControls page 5 from the same checked players, so a
                     ' matching row exists. The name goes through QuoteSafe because it sits inside
                     ' quotes in a filter expression.
-                    dr = _dt.Select("Player='" & QuoteSafe(en.Current.value) & "'")(0)
+                    ParentObject.Invoke(New MethodInvoker(Sub() dr = _dt.Select("Player='" & QuoteSafe(en.Current.value) & "'")(0)))
                     ' One file enumerator is shared by every player, so it must be rewound before
                     ' each player's pass.
                     enf.Reset()
                     Do While enf.MoveNext
 
-                        dr("Status") = "Transferring " & enf.Current.value
+                        ' Cancel stops the run before the next file, second of waiting or restart.
+                        If BackgroundWorker1.CancellationPending Then e.Cancel = True : Exit Sub
+                        ParentObject.Invoke(New MethodInvoker(Sub() dr("Status") = "Transferring " & enf.Current.value))
 
                         Dim fi As New FileInfo(enf.Current.value)
                         Dim fs As FileStream = fi.OpenRead
@@ -388,38 +395,43 @@ Public Class frmSoftwareDistribution
                         ' The key is the folder text plus the list entry. Mid skips the folder and
                         ' the separator after it, so a player receives the relative path. With folder
                         ' C:\New or C:\New\, the player gets bin\a.dll.
-                        Server.PutFile(_clientid, en.Current.value, Mid(enf.Current.value, Len(txtP2SelectedFolder.Text) + 1).TrimStart(Path.DirectorySeparatorChar), mydata)
+                        Server.PutFile(_clientid, en.Current.value, Mid(enf.Current.value, Len(folder) + 1).TrimStart(Path.DirectorySeparatorChar), mydata)
                         ' ProgressBar.Value throws if set above Maximum, so every step is guarded.
-                        If ProgressBar1.Value < ProgressBar1.Maximum Then ProgressBar1.Value += 1
+                        ParentObject.Invoke(New MethodInvoker(Sub() If ProgressBar1.Value < ProgressBar1.Maximum Then ProgressBar1.Value += 1))
                     Loop
 
                     ' add delays for letting to the screen be refreshed
                     For i As Integer = 1 To 5
+                        If BackgroundWorker1.CancellationPending Then e.Cancel = True : Exit Sub
                         System.Threading.Thread.Sleep(1000)
-                        If ProgressBar1.Value < ProgressBar1.Maximum Then ProgressBar1.Value += 1
+                        ParentObject.Invoke(New MethodInvoker(Sub() If ProgressBar1.Value < ProgressBar1.Maximum Then ProgressBar1.Value += 1))
                     Next
 
-                    dr("Status") = "Completed"
+                    ParentObject.Invoke(New MethodInvoker(Sub()
+                                                              dr("Status") = "Completed"
 
-                    If dr("Errors") = "" Then
-                        dr("Errors") = "None"
-                    End If
+                                                              If dr("Errors") = "" Then
+                                                                  dr("Errors") = "None"
+                                                              End If
+                                                          End Sub))
 
                 Catch ex As Exception
                     ' _nbrErrors counts players whose transfer failed, once per player. Restart
                     ' failures below are recorded in the grid but not counted.
                     _nbrErrors += 1
-                    ' when an exception occured steps remaining until 100% is done are executed (kind of)
-                    Dim numberFiles As Integer = Me.chlbP3Files.CheckedIndices.Count - 1
-                    ' On failure the bar jumps ahead by roughly the skipped work, but only when
-                    ' that keeps it below Maximum.
-                    If ProgressBar1.Value + numberFiles + 10 < ProgressBar1.Maximum Then ProgressBar1.Value += numberFiles + 10
-                    dr("Status") = ""
-                    If dr("Errors") = "" Then
-                        dr("Errors") = enf.Current.value & ": " & ex.Message
-                    Else
-                        dr("Errors") = dr("Errors") & " - " & enf.Current.value & ": " & ex.Message
-                    End If
+                    ParentObject.Invoke(New MethodInvoker(Sub()
+                                                              ' when an exception occured steps remaining until 100% is done are executed (kind of)
+                                                              Dim numberFiles As Integer = Me.chlbP3Files.CheckedIndices.Count - 1
+                                                              ' On failure the bar jumps ahead by roughly the skipped work, but only when
+                                                              ' that keeps it below Maximum.
+                                                              If ProgressBar1.Value + numberFiles + 10 < ProgressBar1.Maximum Then ProgressBar1.Value += numberFiles + 10
+                                                              dr("Status") = ""
+                                                              If dr("Errors") = "" Then
+                                                                  dr("Errors") = enf.Current.value & ": " & ex.Message
+                                                              Else
+                                                                  dr("Errors") = dr("Errors") & " - " & enf.Current.value & ": " & ex.Message
+                                                              End If
+                                                          End Sub))
 
                 End Try
 
@@ -429,8 +441,9 @@ Public Class frmSoftwareDistribution
             For i As Integer = 1 To 20
                 ' A single 20-second wait follows all transfers before any restart. This matches
                 ' the 20 extra ticks in Maximum.
+                If BackgroundWorker1.CancellationPending Then e.Cancel = True : Exit Sub
                 System.Threading.Thread.Sleep(1000)
-                If ProgressBar1.Value < ProgressBar1.Maximum Then ProgressBar1.Value += 1
+                ParentObject.Invoke(New MethodInvoker(Sub() If ProgressBar1.Value < ProgressBar1.Maximum Then ProgressBar1.Value += 1))
             Next
 
             ' Restart is attempted for every selected player, including those whose transfer
@@ -438,35 +451,42 @@ Public Class frmSoftwareDistribution
             en.Reset()
             Do While en.MoveNext
 
+                If BackgroundWorker1.CancellationPending Then e.Cancel = True : Exit Sub
 
                 Try
 
-                    dr = _dt.Select("Player='" & QuoteSafe(en.Current.value) & "'")(0)
+                    ParentObject.Invoke(New MethodInvoker(Sub() dr = _dt.Select("Player='" & QuoteSafe(en.Current.value) & "'")(0)))
                     Server.RestartPlayer(_clientid, en.Current.value)
-                    If ProgressBar1.Value < ProgressBar1.Maximum Then ProgressBar1.Value += 1
+                    ParentObject.Invoke(New MethodInvoker(Sub() If ProgressBar1.Value < ProgressBar1.Maximum Then ProgressBar1.Value += 1))
 
                 Catch ex As Exception
-                    dr("Status") = ""
-                    If dr("Errors") = "" Then
-                        dr("Errors") = ex.Message
-                    Else
-                        dr("Errors") = dr("Errors") & " - " & ex.Message
-                    End If
+                    ParentObject.Invoke(New MethodInvoker(Sub()
+                                                              dr("Status") = ""
+                                                              If dr("Errors") = "" Then
+                                                                  dr("Errors") = ex.Message
+                                                              Else
+                                                                  dr("Errors") = dr("Errors") & " - " & ex.Message
+                                                              End If
+                                                          End Sub))
 
                 End Try
 
             Loop
 
         Catch ex As Exception
-            ProgressBar1.Value = ProgressBar1.Maximum
-            MsgBox(ex.Message)
+            ParentObject.Invoke(New MethodInvoker(Sub()
+                                                      ProgressBar1.Value = ProgressBar1.Maximum
+                                                      MsgBox(ex.Message)
+                                                  End Sub))
         Finally
             ' Whatever happened, the bar ends full and Run becomes Close. This is how btnRun_Click
             ' knows to hide the form.
-            ProgressBar1.Value = ProgressBar1.Maximum
-            btnCancel.Enabled = False
-            btnRun.Text = ccCloseText
-            btnRun.Enabled = True
+            ParentObject.Invoke(New MethodInvoker(Sub()
+                                                      ProgressBar1.Value = ProgressBar1.Maximum
+                                                      btnCancel.Enabled = False
+                                                      btnRun.Text = ccCloseText
+                                                      btnRun.Enabled = True
+                                                  End Sub))
         End Try
 
     End Sub
@@ -489,8 +509,9 @@ Public Class frmSoftwareDistribution
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
-        ' prevents this sub from being called multiple times.
-        If Not _completionSignaled Then
+        ' prevents this sub from being called multiple times. A cancelled run closed the dialog and
+        ' reports nothing.
+        If Not _completionSignaled And Not e.Cancelled Then
             _completionSignaled = True
             RaiseEvent Completed()
         End If
