@@ -342,6 +342,21 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub OptionsTellWhenTheStoredSettingsCannotBeRead()
+        Dim f As frmMain = Ready()
+        Try
+            f._server.SaveSetting(_clientid, "FTP upload mode", "ftp")
+            f._server.SaveSetting(_clientid, "Minimum television channel", "40000")
+            Dim texts = AnswerMessages(DialogResult.OK, DialogResult.OK)
+            f.ButtonCommandServerOptions.PerformClick()
+            f.ButtonCommandTelevisionOptions.PerformClick()
+            Assert.Equal(2, texts.Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ClosingTheProgramAsksToSaveEachModifiedTab()
         Dim f As frmMain = Ready()
         Try

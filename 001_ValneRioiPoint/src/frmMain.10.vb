@@ -28,9 +28,8 @@ Partial Public Class frmMain
 
             s = _server.GetSetting(_clientid, "Minimum television channel")
             If Not IsDBNull(s) Then
-                ' Numbers outside the Short range throw, and the empty Catch then ends the handler
-                ' without showing the dialog. Text that isn't numeric leaves the dialog default in
-                ' place.
+                ' Numbers outside the Short range throw, and the Catch then shows the error instead
+                ' of the dialog. Text that isn't numeric leaves the dialog default in place.
                 If IsNumeric(s) Then o.MinimumChannel = CShort(s)
             End If
             s = _server.GetSetting(_clientid, "Maximum television channel")
@@ -73,6 +72,7 @@ Partial Public Class frmMain
             ' SetControls runs whether the dialog was confirmed or cancelled.
             SetControls()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
         Finally
             Cursor = Cursors.Default
         End Try

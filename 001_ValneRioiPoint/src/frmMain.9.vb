@@ -576,8 +576,7 @@ Partial Public Class frmMain
                     .Upload = FTPUploadPlayersMode.AllPlayers
                 Else
                     ' Any value other than "0" is cast straight to the enum. A non-numeric value
-                    ' makes CInt throw, and the Catch then ends the handler without showing the
-                    ' form.
+                    ' makes CInt throw, and the Catch then shows the error instead of the form.
                     .Upload = CType(CInt(s), FTPUploadPlayersMode)
                 End If
                 s = _server.GetSetting(_clientid, "FTP server")
@@ -643,8 +642,8 @@ Partial Public Class frmMain
 
                     For i As Integer = 67 To 90
                         ' Indexing the collection by a letter that is missing throws, and the
-                        ' Catch then ends the save part way through, so the form must hand back an
-                        ' entry for every letter from C to Z.
+                        ' Catch then shows the error of a save ended part way through, so the form
+                        ' must hand back an entry for every letter from C to Z.
                         _server.SaveSetting(_clientid, "Mapped Network Drive " & Chr(i), CStr(.MappedDrives(CStr(Chr(i)))))
                     Next
 
@@ -657,6 +656,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
         Finally
             ' The cursor is reset whether the form was saved, cancelled or an error occurred.
             Me.Cursor = Cursors.Default
