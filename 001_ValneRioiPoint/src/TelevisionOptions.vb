@@ -109,6 +109,7 @@ Public Class TelevisionOptions
                 ' incoming value unchanged, so the grid keeps the old list.
                 value = editor.Channels
             End If
+            editor.Dispose()
 
             Return value
 

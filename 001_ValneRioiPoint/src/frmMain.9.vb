@@ -654,6 +654,7 @@ Partial Public Class frmMain
 
                 End With
             End If
+            ServerOptionsForm.Dispose()
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, ccProgramName)

@@ -35,7 +35,7 @@ Public Class clsPowerPointSpecific
     End Sub
     Public WriteOnly Property ShowStartupDialog(ByVal ppt As PowerPoint.Application) As Boolean
         Set(ByVal value As Boolean)
-            ppt.ShowStartupDialog = Office.MsoTriState.msoFalse
+            ppt.ShowStartupDialog = If(value, Office.MsoTriState.msoTrue, Office.MsoTriState.msoFalse)
         End Set
     End Property
     Public Sub PowerPointSlideShowStart(ByVal f As String)
