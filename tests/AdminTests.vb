@@ -133,6 +133,7 @@ Public Class AdminTests
             f.ButtonCommandDistributeNewSoftware.PerformClick()
             Assert.Equal({"P1"}, players)
             Assert.False(offThread)
+            Assert.True(f.Enabled)
             Assert.Equal("Distribution completed without errors.", texts(0))
             Assert.True(IO.File.Exists(Path.Combine(Server.PlayerFolder("P1"), "bin", "a.dll")))
             Assert.False(IO.File.Exists(Path.Combine(Server.PlayerFolder("P1"), "config.xml")))

@@ -308,9 +308,10 @@ Public Class frmSoftwareDistribution
 
     Private Sub btnRun_Click(sender As Object, e As EventArgs) Handles btnRun.Click
 
-        ' After a run the same button only hides the form. It does not start another distribution.
+        ' After a run the same button only closes the form. It does not start another distribution.
+        ' Hiding it instead left the main window disabled under Mono.
         If btnRun.Text = ccCloseText Then
-            Me.Hide()
+            Me.Close()
             Exit Sub
         End If
 
@@ -480,7 +481,7 @@ Public Class frmSoftwareDistribution
                                                   End Sub))
         Finally
             ' Whatever happened, the bar ends full and Run becomes Close. This is how btnRun_Click
-            ' knows to hide the form.
+            ' knows to close the form.
             ParentObject.Invoke(New MethodInvoker(Sub()
                                                       ProgressBar1.Value = ProgressBar1.Maximum
                                                       btnCancel.Enabled = False
