@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' Jobs 13-20: server and television options, mail alerts, licences, software distribution, usage,
+''' Server and television options, mail alerts, licences, software distribution, usage,
 ''' about and the main editor tabs, each from its ribbon command; then the rules they rest on.
 ''' </summary>
 Public Class AdminTests
@@ -212,7 +212,7 @@ Public Class AdminTests
         End Try
     End Sub
 
-    ' The rules the jobs rest on.
+    ' The rules the commands above rest on.
 
     <Fact>
     Public Sub ServerOptionsRefuseValuesOutOfRange()

@@ -1,10 +1,10 @@
 Imports System.IO
 Imports System.Reflection
 
-''' <summary>Players, the player overview, player commands, the activity log and groups (jobs 5-9).</summary>
+''' <summary>Players, the player overview, player commands, the activity log and groups.</summary>
 Public Class PlayerTests
 
-    ' Job 5: New player (ribbon) → its tab opens with its settings in the grid; edits warn once and
+    ' New player (ribbon) → its tab opens with its settings in the grid; edits warn once and
     ' mark the tab; Save sends EditPlayer and the tree and tile follow the new name; Delete asks and
     ' removes it.
     <Fact>
@@ -46,7 +46,7 @@ Public Class PlayerTests
         End Try
     End Sub
 
-    ' Job 6: a tile per player (a player added while running takes the tile path outside
+    ' A tile per player (a player added while running takes the tile path outside
     ' PopulatePlayers), live on an alive signal, the stand-in's thumbnail on tile and tab, sound
     ' button and volume bar saved, size from the menu.
     <Fact>
@@ -78,7 +78,7 @@ Public Class PlayerTests
         End Try
     End Sub
 
-    ' Job 7: each command from the tree menu, the tile menu and the tab menu reaches the stand-in
+    ' Each command from the tree menu, the tile menu and the tab menu reaches the stand-in
     ' for that player, which reports it in the server output.
     <Fact>
     Public Sub PlayerCommandsFromTreeTileAndTabReachTheServer()
@@ -117,7 +117,7 @@ Public Class PlayerTests
         End Try
     End Sub
 
-    ' Job 8: "View activity" opens the player's log tab (once) and that player's log lines show in it.
+    ' "View activity" opens the player's log tab (once) and that player's log lines show in it.
     <Fact>
     Public Sub ViewActivityShowsThatPlayersLogLines()
         Dim f As frmMain = Start()
@@ -140,7 +140,7 @@ Public Class PlayerTests
         End Try
     End Sub
 
-    ' Job 9: New group → its tab lists all players; ticking and renaming mark it; Save sends
+    ' New group → its tab lists all players; ticking and renaming mark it; Save sends
     ' EditGroup and SaveGroupPlayers; Delete removes it.
     <Fact>
     Public Sub NewGroupTicksMembersSavesAndDeletes()
