@@ -48,43 +48,43 @@ Public Class AssignmentEditor
         row("Text") = "Video playlist - Lowest priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
-        row("Priority") = 150
+        row("Priority") = PlaylistPriority.AudioPlaylistHighestPriority
         row("Text") = "Audio playlist - Highest priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
-        row("Priority") = 151
+        row("Priority") = PlaylistPriority.AudioPlaylistHigherPriority
         row("Text") = "Audio playlist - Higher priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
-        row("Priority") = 152
+        row("Priority") = PlaylistPriority.AudioPlaylistMediumPriority
         row("Text") = "Audio playlist - Medium priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
-        row("Priority") = 153
+        row("Priority") = PlaylistPriority.AudioPlaylistLowerPriority
         row("Text") = "Audio playlist - Lower priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
-        row("Priority") = 154
+        row("Priority") = PlaylistPriority.AudioPlaylistLowestPriority
         row("Text") = "Audio playlist - Lowest priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
-        row("Priority") = 175
+        row("Priority") = PlaylistPriority.MMSHighestPriority
         row("Text") = "Streaming video - Highest priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
-        row("Priority") = 176
+        row("Priority") = PlaylistPriority.MMSHigherPriority
         row("Text") = "Streaming video - Higher priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
-        row("Priority") = 177
+        row("Priority") = PlaylistPriority.MMSMediumPriority
         row("Text") = "Streaming video - Medium priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
-        row("Priority") = 178
+        row("Priority") = PlaylistPriority.MMSLowerPriority
         row("Text") = "Streaming video - Lower priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
-        row("Priority") = 179
+        row("Priority") = PlaylistPriority.MMSLowestPriority
         row("Text") = "Streaming video - Lowest priority"
         _dtPriority.Rows.Add(row)
         row = _dtPriority.NewRow
@@ -124,16 +124,16 @@ Public Class AssignmentEditor
         priorities.Add(PlaylistPriority.VideoPlaylistMediumPriority)
         priorities.Add(PlaylistPriority.VideoPlaylistLowerPriority)
         priorities.Add(PlaylistPriority.VideoPlaylistLowestPriority)
-        priorities.Add(150)
-        priorities.Add(151)
-        priorities.Add(152)
-        priorities.Add(153)
-        priorities.Add(154)
-        priorities.Add(175)
-        priorities.Add(176)
-        priorities.Add(177)
-        priorities.Add(178)
-        priorities.Add(179)
+        priorities.Add(PlaylistPriority.AudioPlaylistHighestPriority)
+        priorities.Add(PlaylistPriority.AudioPlaylistHigherPriority)
+        priorities.Add(PlaylistPriority.AudioPlaylistMediumPriority)
+        priorities.Add(PlaylistPriority.AudioPlaylistLowerPriority)
+        priorities.Add(PlaylistPriority.AudioPlaylistLowestPriority)
+        priorities.Add(PlaylistPriority.MMSHighestPriority)
+        priorities.Add(PlaylistPriority.MMSHigherPriority)
+        priorities.Add(PlaylistPriority.MMSMediumPriority)
+        priorities.Add(PlaylistPriority.MMSLowerPriority)
+        priorities.Add(PlaylistPriority.MMSLowestPriority)
         valueList.PopulateValueList(priorities, "Priority")
         ' Gives each priority value the caption from _dtPriority.
         valueList.PopulateValueList(_dtPriority.DefaultView, "Priority", "Text")
@@ -203,9 +203,9 @@ Public Class AssignmentEditor
             Dim c As New Collection
             For Each ass As ValneRio.IPoint.Server.Assignment In _Assignments
                 ass = CopyOf(ass)
-                If ass.Type = 2 Then
+                If ass.Type = Type.Audio Then
                     ass.Priority = ass.Priority - 50
-                ElseIf ass.Type = 5 Then
+                ElseIf ass.Type = Type.MMS Then
                     ass.Priority = ass.Priority - 75
                 End If
                 c.Add(ass)
@@ -219,9 +219,9 @@ Public Class AssignmentEditor
                 ' copies, so the caller's objects keep their priorities after a Cancel.
                 For Each ass As ValneRio.IPoint.Server.Assignment In value
                     ass = CopyOf(ass)
-                    If ass.Type = 2 Then
+                    If ass.Type = Type.Audio Then
                         ass.Priority = ass.Priority + 50
-                    ElseIf ass.Type = 5 Then
+                    ElseIf ass.Type = Type.MMS Then
                         ass.Priority = ass.Priority + 75
                     End If
                     ' The DBID becomes the Collection key as a string. Every lookup uses
@@ -321,18 +321,18 @@ Public Class AssignmentEditor
                 If included Then _dt.Rows.Add(row)
             Else
                 'not isEveryDay  **************************************************************************************
-                Dim D1 As Date = ass.DateFrom, D2 As Date = ass.DateFrom, Ear As Date = ass.DateTo
+                Dim D1 As Date = ass.DateFrom, D2 As Date = ass.DateFrom, lastDay As Date = ass.DateTo
 
                 If D2 < TimeLine.FirstDate Then D2 = TimeLine.FirstDate.Date
 
                 ' Recurring bars are only made up to one day past the visible end. This is why the
                 ' date-change handlers rebuild every assignment.
-                If Ear > TimeLine.LastDate.AddDays(1) Then Ear = TimeLine.LastDate.AddDays(1)
+                If lastDay > TimeLine.LastDate.AddDays(1) Then lastDay = TimeLine.LastDate.AddDays(1)
 
                 ' Makes one bar per matching weekday from DateFrom on. Each bar runs from the day
                 ' plus TimeFrom to the same day plus TimeTo. A Monday with 08:00 and 17:30 gives a
                 ' bar from 08:00 to 17:30 that Monday.
-                While D1 <= Ear
+                While D1 <= lastDay
                     D2 = D1
                     If (D2.DayOfWeek = DayOfWeek.Monday And ass.Mondays) Or (D2.DayOfWeek = DayOfWeek.Tuesday And ass.Tuesdays) Or (D2.DayOfWeek = DayOfWeek.Wednesday And ass.Wednesdays) Or (D2.DayOfWeek = DayOfWeek.Thursday And ass.Thursdays) Or (D2.DayOfWeek = DayOfWeek.Friday And ass.Fridays) Or (D2.DayOfWeek = DayOfWeek.Saturday And ass.Saturdays) Or (D2.DayOfWeek = DayOfWeek.Sunday And ass.Sundays) Then
                         D2 = D2.AddHours(ass.TimeFrom.Hours)
@@ -472,12 +472,12 @@ Public Class AssignmentEditor
         Dim c As Collection = Playlists 'c has all the playlists
         Dim ColectionOfVideoPlaylists As New Collection
         For Each v As ValneRio.IPoint.Server.Playlist In c
-            If v.Type = 1 Then ColectionOfVideoPlaylists.Add(v) 'make a new colecction with the playlist that are type of video
+            If v.Type = PlaylistType.Video Then ColectionOfVideoPlaylists.Add(v) 'make a new colecction with the playlist that are type of video
         Next
         frm.Playlists = ColectionOfVideoPlaylists
         If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim ass As ValneRio.IPoint.Server.Assignment = frm.Assignment
-            ass.Type = 1
+            ass.Type = Type.Video
             ' New items get a negative id one below the lowest so far, so they never take a key
             ' already in _Assignments.
             minID -= 1
@@ -495,14 +495,14 @@ Public Class AssignmentEditor
         If _PorG = "P" Then frm.Player = _Player Else frm.Group = _Group ' Set the Player or the Group to frm (PlaylistAssigment form)
         'need to take all the playlists that are type of audio
         Dim c As Collection = Playlists 'c has all the playlists
-        Dim ColectionOfVideoPlaylists As New Collection
+        Dim ColectionOfAudioPlaylists As New Collection
         For Each v As ValneRio.IPoint.Server.Playlist In c
-            If v.Type = 2 Then ColectionOfVideoPlaylists.Add(v) 'make a new colecction with the playlist that are type of audio
+            If v.Type = PlaylistType.Audio Then ColectionOfAudioPlaylists.Add(v) 'make a new colecction with the playlist that are type of audio
         Next
-        frm.Playlists = ColectionOfVideoPlaylists
+        frm.Playlists = ColectionOfAudioPlaylists
         If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim ass As ValneRio.IPoint.Server.Assignment = frm.Assignment
-            ass.Type = 2
+            ass.Type = Type.Audio
             ' The offset goes on before the redraw, so the bar is labelled and coloured in the
             ' audio range.
             ass.Priority = ass.Priority + 50
@@ -550,7 +550,7 @@ Public Class AssignmentEditor
 
         'take asignment item data from dt  **********************************************************************
         If Me.TimeLine.SelectedItems.Count > 0 AndAlso TypeOf Me.TimeLine.SelectedItems(0) Is Janus.Windows.TimeLine.TimeLineItem Then
-            Dim dr As DataRowView = CType(CType(Me.TimeLine.SelectedItems(0), Janus.Windows.TimeLine.TimeLineItem).DataRow, DataRowView)
+            Dim dr As DataRowView = CType(Me.TimeLine.SelectedItems(0).DataRow, DataRowView)
             If dr.Row IsNot Nothing Then
 
                 Dim r As DataRow = dr.Row
@@ -563,18 +563,18 @@ Public Class AssignmentEditor
                         If _PorG = "P" Then pa.Player = _Player Else pa.Group = _Group
                         'need to take all the playlists that are type of video
                         Dim c As Collection = Playlists 'c has all the playlists
-                        Dim ColectionOfVideoPlaylists As New Collection
+                        Dim ColectionOfPlaylists As New Collection
                         For Each v As ValneRio.IPoint.Server.Playlist In c
                             'v.Type = 1 video playlist
                             'v.Type = 2 audio playlist
                             Select Case ass.Type
                                 Case Type.Video
-                                    If v.Type = 1 Then ColectionOfVideoPlaylists.Add(v) 'make a new colecction with the playlist that are type of video
+                                    If v.Type = PlaylistType.Video Then ColectionOfPlaylists.Add(v) 'make a new colecction with the playlist that are type of video
                                 Case Type.Audio
-                                    If v.Type = 2 Then ColectionOfVideoPlaylists.Add(v) 'make a new colecction with the playlist that are type of audio
+                                    If v.Type = PlaylistType.Audio Then ColectionOfPlaylists.Add(v) 'make a new colecction with the playlist that are type of audio
                             End Select
                         Next
-                        pa.Playlists = ColectionOfVideoPlaylists
+                        pa.Playlists = ColectionOfPlaylists
 
 
                         pa.Assignment = ass
@@ -645,7 +645,7 @@ Public Class AssignmentEditor
     Private Sub DeleteCurrentAssignment()
 
         If Me.TimeLine.SelectedItems.Count > 0 AndAlso TypeOf Me.TimeLine.SelectedItems(0) Is Janus.Windows.TimeLine.TimeLineItem Then
-            Dim dr As DataRowView = CType(CType(Me.TimeLine.SelectedItems(0), Janus.Windows.TimeLine.TimeLineItem).DataRow, DataRowView)
+            Dim dr As DataRowView = CType(Me.TimeLine.SelectedItems(0).DataRow, DataRowView)
             If dr IsNot Nothing Then
                 If dr.Row IsNot Nothing Then
                     Dim dtr As DataRow = dr.Row

@@ -77,7 +77,7 @@ Public Class MMSAssignment
                 ' The list runs from Lowest to Highest, and the editor adds 75: Lowest gives 104
                 ' (179, its "Lowest" lane) and Highest 100 (175).
                 .Priority = 104 - ComboBoxPriority.SelectedIndex
-                .Type = 5
+                .Type = Server.Type.MMS
                 .MMSChannel = TextBoxMMSChannel.Text
                 If RadioButtonFullScreen.Checked Then
                     .MMSMode = 1
@@ -136,7 +136,7 @@ Public Class MMSAssignment
                 ' The combo index counts up from 179 (Lowest) to 175 (Highest), the order of the
                 ' five items added in New; 177 selects index 2, Normal. A value outside 175 to 179
                 ' makes SelectedIndex throw ArgumentOutOfRangeException.
-                ComboBoxPriority.SelectedIndex = 179 - Value.Priority
+                ComboBoxPriority.SelectedIndex = Server.PlaylistPriority.MMSLowestPriority - Value.Priority
 
                 TextBoxMMSChannel.Text = Value.MMSChannel
                 GetPreview()

@@ -142,10 +142,10 @@ Public Class PlaylistAssignment
                 ' offset: 102 selects index 2 (High), 151 selects index 1 (Highest). A value
                 ' outside 100–104 and 150–154 gives an index outside 0–4, and SelectedIndex
                 ' throws.
-                If Value.Priority >= 100 And Value.Priority < 150 Then
-                    ComboBoxPriority.SelectedIndex = CInt(Value.Priority - 100)
+                If Value.Priority >= PlaylistPriority.VideoPlaylistHighestPriority And Value.Priority < PlaylistPriority.AudioPlaylistHighestPriority Then
+                    ComboBoxPriority.SelectedIndex = Value.Priority - PlaylistPriority.VideoPlaylistHighestPriority
                 Else
-                    ComboBoxPriority.SelectedIndex = CInt(Value.Priority - 150)
+                    ComboBoxPriority.SelectedIndex = Value.Priority - PlaylistPriority.AudioPlaylistHighestPriority
                 End If
                 ' All day is stored as 00:00 to 00:00, so a window of exactly midnight to midnight
                 ' reads back as All day. Seconds are ignored in this test.

@@ -150,8 +150,8 @@ Public Class TickerAssignment
                 End If
                 ' Priority and Type are always overwritten with these fixed values, whatever the
                 ' assignment that was passed in.
-                .Priority = 300
-                .Type = 4
+                .Priority = PlaylistPriority.Tickers
+                .Type = Type.Ticker
                 .Ticker = CStr(ComboboxTicker.SelectedItem)
 
                 .DateFrom = DateTimePickerDateFrom.Value
@@ -172,21 +172,21 @@ Public Class TickerAssignment
                 ' Monday to Sunday. Otherwise Day1 is Sunday and Day2 to Day7 are Monday to
                 ' Saturday. New labels them and the setter below maps them the same way.
                 If DateTimeFormatInfo.CurrentInfo.FirstDayOfWeek = DayOfWeek.Monday Then
-                    .Mondays = CBool(CheckBoxDay1.Checked)
-                    .Tuesdays = CBool(CheckBoxDay2.Checked)
-                    .Wednesdays = CBool(CheckBoxDay3.Checked)
-                    .Thursdays = CBool(CheckBoxDay4.Checked)
-                    .Fridays = CBool(CheckBoxDay5.Checked)
-                    .Saturdays = CBool(CheckBoxDay6.Checked)
-                    .Sundays = CBool(CheckBoxDay7.Checked)
+                    .Mondays = CheckBoxDay1.Checked
+                    .Tuesdays = CheckBoxDay2.Checked
+                    .Wednesdays = CheckBoxDay3.Checked
+                    .Thursdays = CheckBoxDay4.Checked
+                    .Fridays = CheckBoxDay5.Checked
+                    .Saturdays = CheckBoxDay6.Checked
+                    .Sundays = CheckBoxDay7.Checked
                 Else
-                    .Mondays = CBool(CheckBoxDay2.Checked)
-                    .Tuesdays = CBool(CheckBoxDay3.Checked)
-                    .Wednesdays = CBool(CheckBoxDay4.Checked)
-                    .Thursdays = CBool(CheckBoxDay5.Checked)
-                    .Fridays = CBool(CheckBoxDay6.Checked)
-                    .Saturdays = CBool(CheckBoxDay7.Checked)
-                    .Sundays = CBool(CheckBoxDay1.Checked)
+                    .Mondays = CheckBoxDay2.Checked
+                    .Tuesdays = CheckBoxDay3.Checked
+                    .Wednesdays = CheckBoxDay4.Checked
+                    .Thursdays = CheckBoxDay5.Checked
+                    .Fridays = CheckBoxDay6.Checked
+                    .Saturdays = CheckBoxDay7.Checked
+                    .Sundays = CheckBoxDay1.Checked
                 End If
             End With
             Return _assignment

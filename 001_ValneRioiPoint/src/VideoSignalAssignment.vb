@@ -91,8 +91,8 @@ Public Class VideoSignalAssignment
                     .Group = Me.ComboBoxPlayer.SelectedItem
                     .Player = ""
                 End If
-                .Priority = 200
-                .Type = 3
+                .Priority = PlaylistPriority.VideoSignal
+                .Type = Type.VideoSignal
                 If Me.ComboboxTVChannel.SelectedIndex <> -1 Then .TVChannel = getTVChannel(Me.ComboboxTVChannel.SelectedItem)
                 ' In full screen the position and size fields are left as they were, not cleared.
                 If Me.RadioButtonFullScreen.Checked Then
