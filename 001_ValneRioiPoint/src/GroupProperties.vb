@@ -194,8 +194,8 @@ Public Class GroupProperties
       End Set
     End Property
 
-    Public Sub Add(ByVal street_address As PlaylistAssignment)
-      List.Add(street_address)
+    Public Sub Add(ByVal value As PlaylistAssignment)
+      List.Add(value)
     End Sub
 
     Public Function IndexOf(ByVal value As PlaylistAssignment) As Integer
@@ -244,9 +244,7 @@ Public Class GroupProperties
 
     Public Sub New(txt As String)
       ' One element is added per part. An empty string still gives one part, and so one element.
-      Dim partlist As String() = txt.Split(";"c)
-
-      For Each part As String In partlist
+      For Each part As String In txt.Split(";"c)
         ' Create Assignment object. 
         Try
           Me.List.Add(New PlaylistAssignment)

@@ -644,8 +644,8 @@ Public Class PlayerProperties
 			End Set
 		End Property
 
-		Public Overloads Sub Add(ByVal street_address As PlaylistAssignment)
-			Me.List.Add(street_address)
+		Public Overloads Sub Add(ByVal value As PlaylistAssignment)
+			Me.List.Add(value)
 		End Sub
 
 		Public Overloads Function IndexOf(ByVal value As PlaylistAssignment) As Integer

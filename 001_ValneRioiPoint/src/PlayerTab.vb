@@ -21,7 +21,6 @@ Public Class PlayerTab
     Private _playlistinfo_nextplaylistat As Date
     Private _ModifiedWarningShown As Boolean = False
 
-    'SM18
     Public Property Player As Server.Player
         Get
             ' Static locals are per tab; each distinct message is shown once in a row, and repeats
@@ -42,7 +41,6 @@ Public Class PlayerTab
                 _player.DisplayMonitor = CDbl(_properties.DisplayMonitor)
                 _player.PowerPointObjectResize = _properties.ObjectResize
                 _player.FolderSynchronization = _properties.Enabled
-                ' ''SM21
                 _player.SynchronizeSchedule = CDbl(_properties.Schedule)
                 _player.SynchronizeAt = _properties.TimeStringToNumeric
                 _player.RemoteFolder = _properties.RemoteFolder
@@ -100,7 +98,6 @@ Public Class PlayerTab
             End With
         End Set
     End Property
-    'SM18
 
     Public WriteOnly Property Thumbnail As System.Drawing.Image
         Set(ByVal value As System.Drawing.Image)
@@ -383,13 +380,11 @@ Err_Handler:
 
     Public Sub Save()
         Try
-            'SM18
             Dim edited As Server.Player = Player
             ' The getter returns Nothing once it has shown why a grid value could not be read; then
             ' nothing is sent and the tab stays modified.
             If edited Is Nothing Then Exit Sub
-            Server.EditPlayer(_clientid, CType(edited, IServer.Player))
-            'SM18
+            Server.EditPlayer(_clientid, edited)
             If _properties.AssignmentsChanged Then
                 Server.SaveAssignments(_clientid, 0, _player.DBID, _properties.Assignments)
                 _properties.AssignmentsChanged = False

@@ -447,8 +447,7 @@ Public Class PlayerThumbnail
                 End If
             Next
         Catch ex As Exception
-            Dim str As String = "Error PlayerThumbnail tmrUpdate: " & ex.Message
-            LogDebug(str)
+            LogDebug("Error PlayerThumbnail tmrUpdate: " & ex.Message)
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
         End Try
     End Sub
