@@ -40,8 +40,7 @@ Public Class OpenServerFileDialogue
             root = "FOLDER " & root
         End If
 
-        Dim t As String = root.Substring(Len("FOLDER "), root.Length - Len("FOLDER "))
-        Me.TreeView1.Nodes.Add(root, t)
+        Me.TreeView1.Nodes.Add(root, root.Substring(Len("FOLDER "), root.Length - Len("FOLDER ")))
         Me.GetFolderInfo(root, TreeView1.Nodes(0))
 
     End Sub

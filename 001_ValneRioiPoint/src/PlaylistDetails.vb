@@ -398,11 +398,11 @@ Public Class PlaylistDetails
         Dim index As Double = _currentitemindex
 
         Dim currentitem = Me.ListBoxItems.Items(CInt(index))
-        ' Key index is the entry above the selection and key index+1 is the selected entry; the
-        ' variable names run the other way. The re-add below still swaps them. With index 2, key
-        ' "2" ends up holding the entry that was selected.
-        Dim currentitemprop As PlaylistItemProperties = _itemproperties(CStr(index))
-        Dim previtemprop As PlaylistItemProperties = _itemproperties(CStr(index + 1))
+        ' Key index is the entry above the selection and key index+1 is the selected entry. The
+        ' re-add below swaps them. With index 2, key "2" ends up holding the entry that was
+        ' selected.
+        Dim previtemprop As PlaylistItemProperties = _itemproperties(CStr(index))
+        Dim currentitemprop As PlaylistItemProperties = _itemproperties(CStr(index + 1))
 
         Me.ListBoxItems.Items.RemoveAt(CInt(index))
 
@@ -411,8 +411,8 @@ Public Class PlaylistDetails
         _itemproperties.Remove(CStr(index))
         _itemproperties.Remove(CStr(index + 1))
 
-        _itemproperties.Add(previtemprop, CStr(index))
-        _itemproperties.Add(currentitemprop, CStr(index + 1))
+        _itemproperties.Add(currentitemprop, CStr(index))
+        _itemproperties.Add(previtemprop, CStr(index + 1))
 
         ' Sets the selection again, which also refreshes _currentitemindex and the grid for the
         ' moved entry.

@@ -137,7 +137,7 @@ Public Class PlaylistProperties
             End If
         End Set
     End Property
-    Private _folderfiles As PlaylistFolderFiles = CType(1, PlaylistFolderFiles)
+    Private _folderfiles As PlaylistFolderFiles = PlaylistFolderFiles.All
 
 
     <CategoryAttribute("Play"),

@@ -130,11 +130,9 @@ Partial Public Class PlaylistTab
             If _details.PlaylistItems.Count = 0 Then
                 MsgBox("This playlist contains no files nor folders.", vbInformation, ccProgramName)
             End If
-            Dim items As Collection
             ' The shown list is replaced by the list read back from the server before the tab is
             ' marked clean. On any exception Modified stays True, so Save stays enabled.
-            items = Server.PlaylistItems(_clientid, Playlist.DBID, False)
-            _details.PlaylistItems = items
+            _details.PlaylistItems = Server.PlaylistItems(_clientid, Playlist.DBID, False)
             Modified = False
         Catch ex As Exception
             MsgBox(ex.Message, vbExclamation, ccProgramName)

@@ -683,7 +683,7 @@ Public Class TickerProperties
             ' Mono has no OLE DB: each OleDb object it makes throws again when finalized, which ends
             ' the program, so there no list is offered.
             If System.Type.GetType("Mono.Runtime") IsNot Nothing Then Exit Function
-            Static dwn As String = ""
+            Static lastDatabase As String = ""
             Dim conn As System.Data.OleDb.OleDbConnection
             Dim dt As DataTable
             Dim i As Integer
@@ -726,7 +726,7 @@ Public Class TickerProperties
                 _dataobjects(i) = Value
                 i += 1
             Next
-            dwn = context.Instance._database
+            lastDatabase = context.Instance._database
             Return New StandardValuesCollection(_dataobjects)
         End Function
 
@@ -764,7 +764,7 @@ Public Class TickerProperties
             ' _dataobject are read by late binding and must stay public fields with these names.
             On Error Resume Next
             'gets list of fields in a table or view of the query
-            Static dwn As String = ""
+            Static lastDatabase As String = ""
             Static tvq As String = ""
             ' With no object chosen, the function returns Nothing without opening a connection.
             If context.Instance._dataobject = "" Then
@@ -795,7 +795,7 @@ Public Class TickerProperties
             dt.TableName = context.Instance._dataobject
             conn.Close()
 
-            dwn = context.Instance._database
+            lastDatabase = context.Instance._database
 
             tvq = context.Instance._dataobject
 

@@ -140,13 +140,13 @@ Public Class TickerTab
     ''' The save and close commands apply only to the focused tab. Entering restores save from this
     ''' tab's own state, and leaving disables both.
     ''' </summary>
-    Private Sub PlaylistTab_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Enter
+    Private Sub TickerTab_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Enter
         ParentObject.DropDownCommandSave.Enabled = _isModified
         ParentObject.QATBSave.Enabled = ParentObject.DropDownCommandSave.Enabled
         ParentObject.DropDownCommandClose.Enabled = True
     End Sub
 
-    Private Sub PlaylistTab_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Leave
+    Private Sub TickerTab_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Leave
         ParentObject.DropDownCommandSave.Enabled = False
         ParentObject.QATBSave.Enabled = ParentObject.DropDownCommandSave.Enabled
         ParentObject.DropDownCommandClose.Enabled = False
@@ -279,13 +279,13 @@ Public Class TickerTabNoPreview
         End Try
     End Sub
 
-    Private Sub PlaylistTab_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Enter
+    Private Sub TickerTabNoPreview_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Enter
         ParentObject.DropDownCommandSave.Enabled = _isModified
         ParentObject.QATBSave.Enabled = ParentObject.DropDownCommandSave.Enabled
         ParentObject.DropDownCommandClose.Enabled = True
     End Sub
 
-    Private Sub PlaylistTab_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Leave
+    Private Sub TickerTabNoPreview_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Leave
         ParentObject.DropDownCommandSave.Enabled = False
         ParentObject.QATBSave.Enabled = ParentObject.DropDownCommandSave.Enabled
         ParentObject.DropDownCommandClose.Enabled = False

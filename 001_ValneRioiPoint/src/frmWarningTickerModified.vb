@@ -1,10 +1,9 @@
 Imports System.Windows.Forms
 Public Class frmWarningTickerModified
     ''' <summary>
-    ''' Wired through Handles MyBase.Load, so the handler's name has no effect; it runs once as the
-    ''' form first loads.
+    ''' Runs once as the form first loads.
     ''' </summary>
-    Private Sub frmTipPlayerModified_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmWarningTickerModified_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         On Error Resume Next
         Dim tmp As String = System.Reflection.Assembly.GetExecutingAssembly().Location
         tmp = IO.Path.GetDirectoryName(tmp) & "\icon.ico"

@@ -103,8 +103,7 @@ Public Class ucfTicker
     ''' </summary>
     Public Sub ShowTicker(ByRef f As Object)
 
-        Dim ShowTickerDelegate As New ShowDelegate(AddressOf ShowRun)
-        UserControl11.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, ShowTickerDelegate, f)
+        UserControl11.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New ShowDelegate(AddressOf ShowRun), f)
 
     End Sub
 
@@ -119,8 +118,7 @@ Public Class ucfTicker
     Public Sub Animate(Run As Boolean)
         Try
             If Run = False Then
-                Dim AnimateDelegate As New AnimateDelegate(AddressOf AnimateRun)
-                UserControl11.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, AnimateDelegate, False)
+                UserControl11.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New AnimateDelegate(AddressOf AnimateRun), False)
             Else
                 timerAnimation.Interval = 10
                 timerAnimation.Enabled = True
@@ -163,10 +161,10 @@ Public Class ucfTicker
             ' Sets milliseconds per pixel of travel. Speed 1 gives (100-1)/5 = 19.8. A 569 px
             ' control with 400 px of text gives 969 * 19.8, about 19186 ms per pass. Speed 100 or
             ' more falls back to 1 ms per pixel.
-            Dim dhhh As Double = 100 - _speed
-            dhhh = dhhh / 5
-            If dhhh <= 0 Then dhhh = 1
-            da.Duration = New Duration(TimeSpan.FromMilliseconds((Me.Width + strwidth) * dhhh))
+            Dim msPerPixel As Double = 100 - _speed
+            msPerPixel = msPerPixel / 5
+            If msPerPixel <= 0 Then msPerPixel = 1
+            da.Duration = New Duration(TimeSpan.FromMilliseconds((Me.Width + strwidth) * msPerPixel))
             Console.WriteLine(da.Duration.TimeSpan.Milliseconds)
             If strwidth <= Me.Width Then
                 da.From = New Thickness(Me.Width, 0, -strwidth, 0)
@@ -176,7 +174,7 @@ Public Class ucfTicker
                 da.To = New Thickness(-strwidth, 0, Me.Width, 0)
             End If
             Select Case _direction
-                Case 1
+                Case Server.TickerDirection.LeftToRight
                     da.To = New Thickness(Me.Width, 0, -strwidth, 0)
                     da.From = New Thickness(-strwidth, 0, strwidth, 0)
                 Case 2
@@ -186,15 +184,15 @@ Public Class ucfTicker
             If Run = True Then
                 UserControl11.Ticker.Foreground = ConvertToBrush(_foreground)
                 Dim sb As New Animation.Storyboard
-                Dim asdfa As New Duration(TimeSpan.FromMilliseconds((Me.Width + strwidth) * dhhh))
+                Dim passDuration As New Duration(TimeSpan.FromMilliseconds((Me.Width + strwidth) * msPerPixel))
                 Dim stl As Animation.DoubleAnimation
                 ' Direction 1 scrolls left to right, and any other value right to left. The text
                 ' always moves from fully past one edge to fully past the other.
                 Select Case _direction
-                    Case 1
-                        stl = New Animation.DoubleAnimation(-strwidth, Me.Width, asdfa)
+                    Case Server.TickerDirection.LeftToRight
+                        stl = New Animation.DoubleAnimation(-strwidth, Me.Width, passDuration)
                     Case Else
-                        stl = New Animation.DoubleAnimation(Me.Width, -strwidth, asdfa)
+                        stl = New Animation.DoubleAnimation(Me.Width, -strwidth, passDuration)
                 End Select
 
                 ' Repeats until replaced. "TickerTransform" is resolved in the Ticker TextBlock's
@@ -241,7 +239,6 @@ Public Class ucfTicker
     Private Sub timerAnimation_Elapsed(sender As Object, e As System.Timers.ElapsedEventArgs) Handles timerAnimation.Elapsed
         timerAnimation.Stop()
         timerAnimation.Enabled = False
-        Dim AnimateDelegate As New AnimateDelegate(AddressOf AnimateRun)
-        UserControl11.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, AnimateDelegate, True)
+        UserControl11.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New AnimateDelegate(AddressOf AnimateRun), True)
     End Sub
 End Class
