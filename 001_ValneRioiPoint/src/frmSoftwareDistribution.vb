@@ -179,11 +179,7 @@ Public Class frmSoftwareDistribution
 
     Private Sub btnP2Browse_Click(sender As Object, e As EventArgs) Handles btnP2Browse.Click
         Dim myOpenDirectoryDialog As New OpenDirectoryDialog
-        Dim myDialogResult As DialogResult
-
-        myDialogResult = myOpenDirectoryDialog.ShowBrowser()
-
-        If myDialogResult = DialogResult.OK Then
+        If myOpenDirectoryDialog.ShowBrowser() = DialogResult.OK Then
             ' Assigning only on change avoids a TextChanged rescan, which would clear the list and
             ' reset the file checks.
             If txtP2SelectedFolder.Text <> myOpenDirectoryDialog.Path Then
@@ -499,8 +495,7 @@ Public Class frmSoftwareDistribution
         If Directory.Exists(txtP2SelectedFolder.Text) Then
             Me.Cursor = Cursors.WaitCursor
             chlbP3Files.Items.Clear()
-            Dim di As New DirectoryInfo(txtP2SelectedFolder.Text)
-            AddFilesFound(txtP2SelectedFolder.Text, di)
+            AddFilesFound(txtP2SelectedFolder.Text, New DirectoryInfo(txtP2SelectedFolder.Text))
             Me.Cursor = Cursors.Default
         End If
 

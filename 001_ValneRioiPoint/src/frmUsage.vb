@@ -110,11 +110,11 @@ Public Class frmUsage
                 End If
             Next
             ' A type that is not checked leaves its slot at 0.
-            If CheckedListBoxPlaylistTypes.GetItemCheckState(0) = CheckState.Checked Then selectedPlaylistTypes(0) = 1
-            If CheckedListBoxPlaylistTypes.GetItemCheckState(1) = CheckState.Checked Then selectedPlaylistTypes(1) = 2
-            If CheckedListBoxPlaylistTypes.GetItemCheckState(2) = CheckState.Checked Then selectedPlaylistTypes(2) = 4
-            If CheckedListBoxPlaylistTypes.GetItemCheckState(3) = CheckState.Checked Then selectedPlaylistTypes(3) = 3
-            If CheckedListBoxPlaylistTypes.GetItemCheckState(4) = CheckState.Checked Then selectedPlaylistTypes(4) = 5
+            If CheckedListBoxPlaylistTypes.GetItemCheckState(0) = CheckState.Checked Then selectedPlaylistTypes(0) = Server.Type.Video
+            If CheckedListBoxPlaylistTypes.GetItemCheckState(1) = CheckState.Checked Then selectedPlaylistTypes(1) = Server.Type.Audio
+            If CheckedListBoxPlaylistTypes.GetItemCheckState(2) = CheckState.Checked Then selectedPlaylistTypes(2) = Server.Type.Ticker
+            If CheckedListBoxPlaylistTypes.GetItemCheckState(3) = CheckState.Checked Then selectedPlaylistTypes(3) = Server.Type.VideoSignal
+            If CheckedListBoxPlaylistTypes.GetItemCheckState(4) = CheckState.Checked Then selectedPlaylistTypes(4) = Server.Type.MMS
             Dim r As DataTable
             r = ParentObject._server.GetUsage(_clientid, selectedPlayers, selectedPlaylistTypes, DateTimePickerStart.Value, DateTimePickerEnd.Value)
             If CheckBoxConsolidate.Checked Then ProgressBarOverall.Value += 1
@@ -154,8 +154,8 @@ Public Class frmUsage
                         Dv = New DataView(r)
                         t = CDate(Source.Item("Start"))
                         t.AddHours(6)
-                        Dim Strel As String
-                        Strel = ""
+                        Dim strFilter As String
+                        strFilter = ""
                         Dim strPlayer As String
                         Dim strItem As String
                         strPlayer = CStr(r.Rows(i).Item("Player"))
@@ -167,10 +167,10 @@ Public Class frmUsage
                         ' The date literal is written as month/day/year with milliseconds. The
                         ' strict ">" leaves out the source row itself and keeps only later entries
                         ' of the same type, player and item.
-                        Strel = CStr("Type=" & r.Rows(i).Item("Type") & " AND Player='" & strPlayer & "'" & " AND Item='" & strItem & "'" & " AND Start > #" & t.Month & "/" & t.Day & "/" & t.Year & " " & t.Hour & ":" & t.Minute & ":" & t.Second & "." & Format(t.Millisecond, "000") & "# " & "")
+                        strFilter = "Type=" & r.Rows(i).Item("Type") & " AND Player='" & strPlayer & "'" & " AND Item='" & strItem & "'" & " AND Start > #" & t.Month & "/" & t.Day & "/" & t.Year & " " & t.Hour & ":" & t.Minute & ":" & t.Second & "." & Format(t.Millisecond, "000") & "# " & ""
                         ' Sorting by start lets the loop below walk the following entries in time
                         ' order and stop at the first gap.
-                        Dv = New DataView(r, Strel, "start", DataViewRowState.CurrentRows)
+                        Dv = New DataView(r, strFilter, "start", DataViewRowState.CurrentRows)
                         If Dv.Count = 0 Then
                             If Source.RowState <> DataRowState.Modified Then
                                 consolidated.ImportRow(Source)
