@@ -1,6 +1,6 @@
 ''' <summary>
 ''' How players and groups are named in the trees (My.Settings.DisplayPlayerNameAs); the values
-''' are the cases of frmMain.SetDisplayName.
+''' are the cases of frmMain.GetDisplayName.
 ''' </summary>
 Public Enum DisplayPlayerNameAs
     ComputerName = 0

@@ -293,9 +293,9 @@ Public Class Hoster
             Dim tn As TreeNode
             ' Type 1 playlists live under the second root node and type 2 under the first. Any
             ' other type leaves tn as Nothing.
-            If value.Type = 1 Then
+            If value.Type = IPoint.IServer.PlaylistType.Video Then
                 tn = Main.tvPlaylists.Nodes(1).Nodes(CStr(value.DBID))
-            ElseIf value.Type = 2 Then
+            ElseIf value.Type = IPoint.IServer.PlaylistType.Audio Then
                 tn = Main.tvPlaylists.Nodes(0).Nodes(CStr(value.DBID))
             End If
             If tn Is Nothing Then
@@ -306,9 +306,9 @@ Public Class Hoster
     Public Overrides Sub PlaylistChanged(value As IPoint.IServer.Playlist)
         If Main IsNot Nothing AndAlso Main.tvPlaylists IsNot Nothing Then
             Dim tn As TreeNode
-            If value.Type = 1 Then
+            If value.Type = IPoint.IServer.PlaylistType.Video Then
                 tn = Main.tvPlaylists.Nodes(1).Nodes(CStr(value.DBID))
-            ElseIf value.Type = 2 Then
+            ElseIf value.Type = IPoint.IServer.PlaylistType.Audio Then
                 tn = Main.tvPlaylists.Nodes(0).Nodes(CStr(value.DBID))
             End If
             ' A playlist whose type is neither 1 nor 2, or whose node is not found, has its change
@@ -321,9 +321,9 @@ Public Class Hoster
     Public Overrides Sub PlaylistDeleted(value As IPoint.IServer.Playlist)
         If Main IsNot Nothing AndAlso Main.tvPlaylists IsNot Nothing Then
             Dim tn As TreeNode
-            If value.Type = 1 Then
+            If value.Type = IPoint.IServer.PlaylistType.Video Then
                 tn = Main.tvPlaylists.Nodes(1).Nodes(CStr(value.DBID))
-            ElseIf value.Type = 2 Then
+            ElseIf value.Type = IPoint.IServer.PlaylistType.Audio Then
                 tn = Main.tvPlaylists.Nodes(0).Nodes(CStr(value.DBID))
             End If
             ' A playlist whose type is neither 1 nor 2, or whose node is not found, is not removed

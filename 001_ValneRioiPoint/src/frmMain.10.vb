@@ -435,8 +435,7 @@ Partial Public Class frmMain
         If e.Button = System.Windows.Forms.MouseButtons.Right Then
             ' A right-click selects the node under the cursor. Over empty space this sets the
             ' selection to Nothing.
-            Dim tnode As TreeNode = tvTickers.GetNodeAt(tvTickers.PointToClient(Cursor.Position))
-            tvTickers.SelectedNode = tnode
+            tvTickers.SelectedNode = tvTickers.GetNodeAt(tvTickers.PointToClient(Cursor.Position))
         End If
     End Sub
 

@@ -231,10 +231,9 @@ Partial Public Class frmMain
                     If Not FlowLayoutPanel1 Is Nothing Then
                         If Not FlowLayoutPanel1.Controls.ContainsKey(CStr(id)) Then
                             ' thumbnail is not there, add it.
-                            Dim n As Integer = _players.Count
                             ' Collection indexes start at 1, so the loop runs from 1 to Count
                             ' inclusive.
-                            For j As Integer = 1 To n
+                            For j As Integer = 1 To _players.Count
                                 Dim p As Player = _players.Item(j)
                                 If Not p Is Nothing AndAlso p.DBID = id Then
                                     ' Only adds a thumbnail for a player already in _players; a
@@ -379,8 +378,7 @@ Public Class clsThumbnailInfo
         Set(value As Bitmap)
             _Image = value
             _LastUpdated = DateTime.UtcNow
-            Dim s As String = "clsThumbnailInfo " & DBID & " image set, _lastupdated = " & _LastUpdated.ToString
-            LogDebug(s)
+            LogDebug("clsThumbnailInfo " & DBID & " image set, _lastupdated = " & _LastUpdated.ToString)
         End Set
     End Property
 

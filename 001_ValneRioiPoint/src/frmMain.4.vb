@@ -91,23 +91,23 @@ Partial Public Class frmMain
 
                 If TypeOf tab Is PlayerTab Then
                     With DirectCast(tab, PlayerTab)
-                        TabControlMain.TabPages.Remove(DirectCast(tab, Global.System.Windows.Forms.TabPage))
+                        TabControlMain.TabPages.Remove(tab)
                     End With
                 ElseIf TypeOf tab Is GroupTab Then
                     With DirectCast(tab, GroupTab)
-                        TabControlMain.TabPages.Remove(DirectCast(tab, Global.System.Windows.Forms.TabPage))
+                        TabControlMain.TabPages.Remove(tab)
                     End With
                 ElseIf TypeOf tab Is PlaylistTab Then
                     With DirectCast(tab, PlaylistTab)
-                        TabControlMain.TabPages.Remove(DirectCast(tab, Global.System.Windows.Forms.TabPage))
+                        TabControlMain.TabPages.Remove(tab)
                     End With
                 ElseIf TypeOf tab Is TickerTab Then
                     With DirectCast(tab, TickerTab)
-                        TabControlMain.TabPages.Remove(DirectCast(tab, Global.System.Windows.Forms.TabPage))
+                        TabControlMain.TabPages.Remove(tab)
                     End With
                 ElseIf TypeOf tab Is TickerTabNoPreview Then
                     With DirectCast(tab, TickerTabNoPreview)
-                        TabControlMain.TabPages.Remove(DirectCast(tab, Global.System.Windows.Forms.TabPage))
+                        TabControlMain.TabPages.Remove(tab)
                     End With
                 End If
             Next
@@ -165,8 +165,7 @@ Partial Public Class frmMain
             ServerAuthenticationString = GetConfigFileSetting(_configfile, "ServerAuthenticationString")
         End If
 
-        Dim tmp As String = GetConfigFileSetting(_configfile, "ServerActiveConnection")
-        Select Case tmp
+        Select Case GetConfigFileSetting(_configfile, "ServerActiveConnection")
             Case "1", ""
                 ServerActiveConnection = True
             Case "0"
@@ -216,7 +215,7 @@ Partial Public Class frmMain
         QATBSave = New Janus.Windows.Ribbon.ButtonCommand
         QATBSave.Text = DropDownCommandSave.Text
         QATBSave.Image = DropDownCommandSave.Image
-        QATBSave.QuickAccessVisibility = CType(1, Janus.Windows.Ribbon.QuickAccessVisibility)
+        QATBSave.QuickAccessVisibility = Janus.Windows.Ribbon.QuickAccessVisibility.Visible
         QATBSave.Enabled = False : Ribbon1.QuickAccessCommands.Add(QATBSave)
 
 
@@ -277,19 +276,19 @@ LoadError:
             tssServerInfo.Text = ServerComputerName & ":" & ServerPortNumber
 
             Dim serverProv As Channels.BinaryServerFormatterSinkProvider
-            Dim serverProv2 As Channels.BinaryClientFormatterSinkProvider
+            Dim clientProv As Channels.BinaryClientFormatterSinkProvider
             Dim props As Collections.IDictionary
 
             If Channels.ChannelServices.RegisteredChannels.Length = 0 Then
                 serverProv = New Channels.BinaryServerFormatterSinkProvider
-                serverProv2 = New Channels.BinaryClientFormatterSinkProvider
+                clientProv = New Channels.BinaryClientFormatterSinkProvider
                 props = New Hashtable
                 ' The server calls back with plain data only: what reaches this port is read at the low level.
                 serverProv.TypeFilterLevel = Runtime.Serialization.Formatters.TypeFilterLevel.Low
                 props.Add("name", ccProgramName)
                 props.Add("port", 0)
                 If ServerPublicMachineName <> "" Then props.Add("machineName", ServerPublicMachineName)
-                _channel = New Channels.Tcp.TcpChannel(props, serverProv2, serverProv)
+                _channel = New Channels.Tcp.TcpChannel(props, clientProv, serverProv)
                 Channels.ChannelServices.RegisterChannel(_channel, False)
             End If
 

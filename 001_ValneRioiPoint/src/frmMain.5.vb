@@ -493,8 +493,7 @@ Partial Public Class frmMain
     ''' when it runs, not when it is queued, so it shows whatever values they hold by then.
     ''' </summary>
     Private Sub UpdateProgressBarThread()
-        Dim args() As Object = {Me, EventArgs.Empty}
-        Me.BeginInvoke(New EventHandler(AddressOf UpdateProgressBar), args)
+        Me.BeginInvoke(New EventHandler(AddressOf UpdateProgressBar), New Object() {Me, EventArgs.Empty})
     End Sub
 
     Private Sub UpdateProgressBar(ByVal o As Object, ByVal e As EventArgs)
@@ -514,8 +513,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub PopulatePlayersThread()
-        Dim args() As Object = {Me, EventArgs.Empty}
-        Me.BeginInvoke(New EventHandler(AddressOf Me.PopulatePlayers), args)
+        Me.BeginInvoke(New EventHandler(AddressOf Me.PopulatePlayers), New Object() {Me, EventArgs.Empty})
     End Sub
 
     ''' <summary>
@@ -579,14 +577,14 @@ Partial Public Class frmMain
     ''' "name (description)". 3 gives "description (name)", or the name if it is empty. Any other
     ''' value returns Nothing. Example: name "P1", description "Hall", mode 3 gives "Hall (P1)".
     ''' </summary>
-    Private Function SetDisplayName(ByVal DisplayID As Single, ByVal PlayerName As String, ByVal PlayerDescription As String) As String
+    Private Function GetDisplayName(ByVal DisplayID As Single, ByVal PlayerName As String, ByVal PlayerDescription As String) As String
 
         Select Case DisplayID
 
-            Case 0
+            Case DisplayPlayerNameAs.ComputerName
                 Return PlayerName
 
-            Case 1
+            Case DisplayPlayerNameAs.ComputerDescription
                 If (If(PlayerDescription, "") <> "") Then
                     Return If(PlayerDescription, "")
                 Else
@@ -594,15 +592,15 @@ Partial Public Class frmMain
                 End If
 
 
-            Case 2
-                Dim IsAddtotvPlayers As String = PlayerName
+            Case DisplayPlayerNameAs.ComputerNameAndDescription
+                Dim nameAndDescription As String = PlayerName
                 If (If(PlayerDescription, "") <> "") Then
-                    IsAddtotvPlayers += " (" & PlayerDescription & ")"
+                    nameAndDescription += " (" & PlayerDescription & ")"
                 End If
-                Return IsAddtotvPlayers
+                Return nameAndDescription
 
 
-            Case 3
+            Case DisplayPlayerNameAs.DescriptionAndComputerName
                 If (If(PlayerDescription, "") <> "") Then
                     Return PlayerDescription & " (" & PlayerName & ")"
                 Else
@@ -640,7 +638,7 @@ Partial Public Class frmMain
 
                 ' A description starting with the separator and naming a folder is a folder path.
                 ' The player becomes the deepest node built from it, keyed by path and labelled
-                ' with the last segment, and SetDisplayName is not applied.
+                ' with the last segment, and GetDisplayName is not applied.
                 If p.Description IsNot Nothing AndAlso p.Description.StartsWith("\") AndAlso p.Description.Trim("\"c) <> "" Then
 
                     'roep functie weer aan...
@@ -650,7 +648,7 @@ Partial Public Class frmMain
                 Else
 
                     tv1 = tvPlayers.Nodes.Add(p.DBID, p.Name)
-                    tv1.Text = SetDisplayName(My.Settings.DisplayPlayerNameAs, p.Name, If(p.Description, ""))
+                    tv1.Text = GetDisplayName(My.Settings.DisplayPlayerNameAs, p.Name, If(p.Description, ""))
 
                 End If
 
@@ -736,8 +734,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub PopulateGroupsThread()
-        Dim args() As Object = {Me, EventArgs.Empty}
-        Me.BeginInvoke(New EventHandler(AddressOf Me.PopulateGroups), args)
+        Me.BeginInvoke(New EventHandler(AddressOf Me.PopulateGroups), New Object() {Me, EventArgs.Empty})
     End Sub
 
     ''' <summary>
@@ -754,7 +751,7 @@ Partial Public Class frmMain
         For Each g In _groups
 
             t1 = tvPlayers.Nodes.Add(g.DBID, g.Name)
-            t1.Text = SetDisplayName(My.Settings.DisplayPlayerNameAs, g.Name, If(g.Description, ""))
+            t1.Text = GetDisplayName(My.Settings.DisplayPlayerNameAs, g.Name, If(g.Description, ""))
             t1.Tag = g
             t1.ImageKey = "Group"
             t1.SelectedImageKey = "Group"
@@ -771,8 +768,7 @@ Partial Public Class frmMain
     End Sub
 
     Public Sub AddPlayerThread(ByVal value As Server.Player)
-        Dim args() As Object = {Me, New PlayerEventArgs(value)}
-        Me.BeginInvoke(New EventHandler(AddressOf Me.AddPlayer), args)
+        Me.BeginInvoke(New EventHandler(AddressOf Me.AddPlayer), New Object() {Me, New PlayerEventArgs(value)})
     End Sub
 
 
@@ -798,7 +794,7 @@ Partial Public Class frmMain
             OpenPlayersTreeNode()
         End If
 
-        Dim _addplayer As Boolean = False
+        Dim alreadyShown As Boolean = False
 
         If _ShowPlayers = ShowPlayersMode.ShowAll Then
 
@@ -806,17 +802,17 @@ Partial Public Class frmMain
             With FlowLayoutPanel1
 
                 ' For Each casts every control to PlayerThumbnail, so FlowLayoutPanel1 must hold
-                ' only PlayerThumbnail controls or this throws. _addplayer is set when a thumbnail
+                ' only PlayerThumbnail controls or this throws. alreadyShown is set when a thumbnail
                 ' with this DBID is already shown.
                 For Each p As PlayerThumbnail In .Controls
                     If p.Tag = a.Value.DBID Then
-                        _addplayer = True
+                        alreadyShown = True
                         Exit For
                     End If
                 Next
 
-                ' A new thumbnail is created only while _addplayer stays False.
-                If Not _addplayer Then
+                ' A new thumbnail is created only while alreadyShown stays False.
+                If Not alreadyShown Then
 
                     Dim l As New PlayerThumbnail
                     With l
@@ -826,7 +822,7 @@ Partial Public Class frmMain
                         .Playlists = _server.Playlists(_clientid)
                         .Tickers = _server.Tickers(_clientid)
                         .PlayerName = a.Value.Name
-                        .DisplayAs = SetDisplayName(My.Settings.DisplayPlayerNameAs, a.Value.Name, If(a.Value.Description, ""))
+                        .DisplayAs = GetDisplayName(My.Settings.DisplayPlayerNameAs, a.Value.Name, If(a.Value.Description, ""))
                         .ParentObject = Me
                         .Width = 80 * (_ToolStripMenuItemSize + 1)
                         .Height = 60 * (_ToolStripMenuItemSize + 1)
@@ -872,8 +868,7 @@ Partial Public Class frmMain
         On Error Resume Next
 
 
-        Dim args() As Object = {Me, New PlayerThumbnailEventArgs(value, IsAlive)}
-        Me.BeginInvoke(New EventHandler(AddressOf Me.AddPlayerThumbnail), args)
+        Me.BeginInvoke(New EventHandler(AddressOf Me.AddPlayerThumbnail), New Object() {Me, New PlayerThumbnailEventArgs(value, IsAlive)})
     End Sub
 
 
@@ -884,18 +879,18 @@ Partial Public Class frmMain
     Private Sub AddPlayerThumbnail(ByVal o As Object, ByVal e As EventArgs)
 
         Dim a As PlayerThumbnailEventArgs = e
-        Dim _addplayer As Boolean = False
+        Dim alreadyShown As Boolean = False
 
         With FlowLayoutPanel1
 
             For Each p As PlayerThumbnail In .Controls
                 If p.Tag = a.Value.DBID Then
-                    _addplayer = True
+                    alreadyShown = True
                     Exit For
                 End If
             Next
 
-            If Not _addplayer Then
+            If Not alreadyShown Then
 
                 Dim l As New PlayerThumbnail
                 With l
@@ -905,7 +900,7 @@ Partial Public Class frmMain
                     .Playlists = _server.Playlists(_clientid)
                     .Tickers = _server.Tickers(_clientid)
                     .PlayerName = a.Value.Name
-                    .DisplayAs = SetDisplayName(My.Settings.DisplayPlayerNameAs, a.Value.Name, If(a.Value.Description, ""))
+                    .DisplayAs = GetDisplayName(My.Settings.DisplayPlayerNameAs, a.Value.Name, If(a.Value.Description, ""))
                     .ParentObject = Me
                     .Width = 80 * (_ToolStripMenuItemSize + 1)
                     .Height = 60 * (_ToolStripMenuItemSize + 1)
@@ -920,8 +915,7 @@ Partial Public Class frmMain
     End Sub
 
     Public Sub DeletePlayerThumbnailThread(ByVal value As Server.Player)
-        Dim args() As Object = {Me, New PlayerEventArgs(value)}
-        Me.BeginInvoke(New EventHandler(AddressOf Me.DeletePlayerThumbnail), args)
+        Me.BeginInvoke(New EventHandler(AddressOf Me.DeletePlayerThumbnail), New Object() {Me, New PlayerEventArgs(value)})
     End Sub
 
 End Class

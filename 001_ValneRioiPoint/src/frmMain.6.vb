@@ -67,7 +67,7 @@ Partial Public Class frmMain
         If newNode IsNot Nothing Then
             ' Appending "" turns a Nothing description into an empty string before it is passed
             ' on.
-            newNode.Text = SetDisplayName(My.Settings.DisplayPlayerNameAs, pe.Value.Name, pe.Value.Description & "")
+            newNode.Text = GetDisplayName(My.Settings.DisplayPlayerNameAs, pe.Value.Name, pe.Value.Description & "")
         End If
 
 
@@ -90,7 +90,7 @@ Partial Public Class frmMain
                 ' Thumbnails are matched by the DBID held in their Tag.
                 If ctrl.Tag = pe.Value.DBID Then
                     ctrl.PlayerName = pe.Value.Name
-                    ctrl.DisplayAs = SetDisplayName(My.Settings.DisplayPlayerNameAs, pe.Value.Name, pe.Value.Description & "")
+                    ctrl.DisplayAs = GetDisplayName(My.Settings.DisplayPlayerNameAs, pe.Value.Name, pe.Value.Description & "")
                     ctrl.Player = pe.Value
                     Exit For
                 End If
@@ -203,7 +203,7 @@ Partial Public Class frmMain
 
         If newNode IsNot Nothing Then
             ' Group nodes use the same display setting as player nodes.
-            newNode.Text = SetDisplayName(My.Settings.DisplayPlayerNameAs, ge.Value.Name, ge.Value.Description & "")
+            newNode.Text = GetDisplayName(My.Settings.DisplayPlayerNameAs, ge.Value.Name, ge.Value.Description & "")
         End If
     End Sub
     Public Sub DeleteGroupThread(value As Server.Group)
@@ -259,11 +259,11 @@ Partial Public Class frmMain
             ' Only types 1 and 2 assign newNode. The lines after End Select use it, so they depend
             ' on every playlist being type 1 or 2.
             Select Case playlist.Type
-                Case 1
+                Case PlaylistType.Video
                     newNode = tvPlaylists.Nodes(1).Nodes.Add(playlist.DBID, playlist.Name)
                     newNode.ImageKey = "Video"
                     newNode.SelectedImageKey = "Video"
-                Case 2
+                Case PlaylistType.Audio
                     newNode = tvPlaylists.Nodes(0).Nodes.Add(playlist.DBID, playlist.Name)
                     newNode.ImageKey = "Audio"
                     newNode.SelectedImageKey = "Audio"
@@ -292,11 +292,11 @@ Partial Public Class frmMain
         Dim newNode As TreeNode
         ' As in PopulatePlaylists, type 1 goes under root 1 and type 2 under root 0. The Tag
         ' assignment below needs one of them to match.
-        If pe.Value.Type = 1 Then
+        If pe.Value.Type = PlaylistType.Video Then
             newNode = tvPlaylists.Nodes(1).Nodes.Add(pe.Value.DBID, pe.Value.Name)
             newNode.ImageKey = "Video"
             newNode.SelectedImageKey = "Video"
-        ElseIf pe.Value.Type = 2 Then
+        ElseIf pe.Value.Type = PlaylistType.Audio Then
             newNode = tvPlaylists.Nodes(0).Nodes.Add(pe.Value.DBID, pe.Value.Name)
             newNode.ImageKey = "Audio"
             newNode.SelectedImageKey = "Audio"
@@ -338,9 +338,9 @@ Partial Public Class frmMain
         Dim newNode As TreeNode
         ' The node is looked up by its key, the DBID as a string. A missing key, or a type other
         ' than 1 or 2, leaves Nothing, which the check below covers.
-        If pe.Value.Type = 1 Then
+        If pe.Value.Type = PlaylistType.Video Then
             newNode = tvPlaylists.Nodes(1).Nodes(CStr(pe.Value.DBID))
-        ElseIf pe.Value.Type = 2 Then
+        ElseIf pe.Value.Type = PlaylistType.Audio Then
             newNode = tvPlaylists.Nodes(0).Nodes(CStr(pe.Value.DBID))
         End If
 
@@ -377,15 +377,15 @@ Partial Public Class frmMain
         Try
             Dim pe = CType(e, PlaylistEventArgs)
 
-            Dim newNode As TreeNode
-            If pe.Value.Type = 1 Then
-                newNode = tvPlaylists.Nodes(1).Nodes(CStr(pe.Value.DBID))
-            ElseIf pe.Value.Type = 2 Then
-                newNode = tvPlaylists.Nodes(0).Nodes(CStr(pe.Value.DBID))
+            Dim delnode As TreeNode
+            If pe.Value.Type = PlaylistType.Video Then
+                delnode = tvPlaylists.Nodes(1).Nodes(CStr(pe.Value.DBID))
+            ElseIf pe.Value.Type = PlaylistType.Audio Then
+                delnode = tvPlaylists.Nodes(0).Nodes(CStr(pe.Value.DBID))
             End If
 
-            If newNode IsNot Nothing Then
-                newNode.Remove()
+            If delnode IsNot Nothing Then
+                delnode.Remove()
             End If
 
             'remove tabcontrol
@@ -525,12 +525,12 @@ Partial Public Class frmMain
         Try
             Dim te = CType(e, TickerEventArgs)
 
-            Dim newNode As TreeNode
+            Dim delnode As TreeNode
             ' A missing key returns Nothing, so the Remove call is skipped.
-            newNode = tvTickers.Nodes(CStr(te.Value.DBID))
+            delnode = tvTickers.Nodes(CStr(te.Value.DBID))
 
-            If newNode IsNot Nothing Then
-                newNode.Remove()
+            If delnode IsNot Nothing Then
+                delnode.Remove()
             End If
 
             'remove tabcontrol

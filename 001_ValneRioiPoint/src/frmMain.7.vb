@@ -403,9 +403,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub tvPlayers_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tvPlayers.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Dim selectednode As TreeNode
-            selectednode = tvPlayers.GetNodeAt(tvPlayers.PointToClient(Windows.Forms.Cursor.Position))
-            tvPlayers.SelectedNode = selectednode
+            tvPlayers.SelectedNode = tvPlayers.GetNodeAt(tvPlayers.PointToClient(Windows.Forms.Cursor.Position))
         End If
     End Sub
 
@@ -684,9 +682,7 @@ Partial Public Class frmMain
 
     Private Sub tvPlaylists_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tvPlaylists.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Dim selectednode As TreeNode
-            selectednode = tvPlaylists.GetNodeAt(tvPlaylists.PointToClient(Windows.Forms.Cursor.Position))
-            tvPlaylists.SelectedNode = selectednode
+            tvPlaylists.SelectedNode = tvPlaylists.GetNodeAt(tvPlaylists.PointToClient(Windows.Forms.Cursor.Position))
         End If
     End Sub
 

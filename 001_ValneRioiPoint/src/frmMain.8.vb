@@ -207,9 +207,9 @@ Partial Public Class frmMain
                 newPlayer.Name = dialog.txtName.Text
                 newPlayer.SoundEnabled = True
                 newPlayer.SoundVolume = 100
-                newPlayer.ProgramType = 1
-                newPlayer.MonitorScreenCapture = 1
-                newPlayer.DisplayMonitor = 0
+                newPlayer.ProgramType = PlayerProgramType.Normal
+                newPlayer.MonitorScreenCapture = PlayerScreenCapture.FirstScreen
+                newPlayer.DisplayMonitor = PlayerDisplayMonitor.AllMonitors
                 newPlayer.AutoLogon = False
                 newPlayer.MonitorEnergySaveMode = True
                 newPlayer.BackColor = System.Drawing.Color.Black
@@ -247,13 +247,13 @@ Partial Public Class frmMain
                     newPlaylist.Type = PlaylistType.Audio
                 End If
 
-                newPlaylist.FolderFiles = 1
-                newPlaylist.Selection = 1
+                newPlaylist.FolderFiles = PlaylistFolderFiles.All
+                newPlaylist.Selection = PlaylistSelection.Files
                 newPlaylist.CopyLocal = True
                 newPlaylist.Randomize = False
                 newPlaylist.AdvanceTime = 10
-                newPlaylist.Animation = 1
-                newPlaylist.AnimationSpeed = 3
+                newPlaylist.Animation = PlaylistImageAnimation.Play_Next
+                newPlaylist.AnimationSpeed = PlaylistImageAnimationSpeed.FAST
                 newPlaylist.PlaylistSignalBegin = ""
                 newPlaylist.PlaylistSignalEnd = ""
                 newPlaylist.PlaylistSendSignals = False
@@ -290,8 +290,7 @@ Partial Public Class frmMain
             dialog.Playlists = playlists
 
             If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Dim newAssignment As Assignment = dialog.Assignment
-                _server.AddAssignment(_clientid, newAssignment)
+                _server.AddAssignment(_clientid, dialog.Assignment)
             End If
         Catch ex As System.Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
@@ -347,8 +346,7 @@ Partial Public Class frmMain
             dialog.Playlists = playlists
 
             If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Dim newAssignment As Assignment = dialog.Assignment
-                _server.AddAssignment(_clientid, newAssignment)
+                _server.AddAssignment(_clientid, dialog.Assignment)
             End If
         Catch ex As System.Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
@@ -370,8 +368,7 @@ Partial Public Class frmMain
             dialog.Tickers = _tickers
 
             If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Dim newAssignment As Assignment = dialog.Assignment
-                _server.AddAssignment(_clientid, newAssignment)
+                _server.AddAssignment(_clientid, dialog.Assignment)
             End If
         Catch ex As System.Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
@@ -394,8 +391,7 @@ Partial Public Class frmMain
             dialog.Players = players
 
             If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Dim newAssignment As Assignment = dialog.Assignment
-                _server.AddAssignment(_clientid, newAssignment)
+                _server.AddAssignment(_clientid, dialog.Assignment)
             End If
         Catch ex As System.Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, ccProgramName)
@@ -581,9 +577,8 @@ Partial Public Class frmMain
         ' The whole UI block depends on a saved WindowState. On first run nothing is stored, so
         ' the designer layout and the ShowAll default stay in effect.
         If GetSetting(ccProgramName, "UI", "WindowState", "") <> "" Then
-            ' The stored value is compared with 1, which is FormWindowState.Minimized, so a form
-            ' saved while minimized reopens in the Normal state instead of minimized.
-            If GetSetting(ccProgramName, "UI", "WindowState", CStr(FormWindowState.Normal)) = 1 Then
+            ' A form saved while minimized reopens in the Normal state instead of minimized.
+            If GetSetting(ccProgramName, "UI", "WindowState", CStr(FormWindowState.Normal)) = FormWindowState.Minimized Then
                 WindowState = FormWindowState.Normal
             Else
                 WindowState = CInt(GetSetting(ccProgramName, "UI", "WindowState", CStr(FormWindowState.Normal)))
@@ -598,7 +593,7 @@ Partial Public Class frmMain
             ThumbnailSize = CInt(GetSetting(ccProgramName, "UI", "ThumbnailSize", ""))
             ThumbnailPlayerSize = CInt(GetSetting(ccProgramName, "UI", "ThumbnailPlayerSize", ""))
 
-            ShowPlayers = CInt(GetSetting(ccProgramName, "UI", "ShowPlayers", CStr(1)))
+            ShowPlayers = CInt(GetSetting(ccProgramName, "UI", "ShowPlayers", CStr(ShowPlayersMode.ShowAll)))
 
             AssignmentInterval = CInt(GetSetting(ccProgramName, "UI", "assignmentinterval", ""))
         End If

@@ -130,14 +130,14 @@ Partial Public Class frmMain
                 ' which holds the DBID. A thumbnail is added only when neither matches, so the
                 ' same player is never shown twice.
                 If Not FlowLayoutPanel1.Controls.ContainsKey(Player.DBID) Then
-                    Dim active As Boolean = False
+                    Dim found As Boolean = False
                     For Each pct As PlayerThumbnail In FlowLayoutPanel1.Controls
                         If pct.Tag = Player.DBID Then
-                            active = True
+                            found = True
                             Exit For
                         End If
                     Next
-                    If Not active Then
+                    If Not found Then
                         Dim thumbnail As New PlayerThumbnail
                         thumbnail.Tag = Player.DBID
                         thumbnail.Server = _server
@@ -426,13 +426,13 @@ Partial Public Class frmMain
 
         ' Collect first and remove afterwards, since removing from Controls inside the For Each
         ' would change the collection being enumerated.
-        Dim active As New Microsoft.VisualBasic.Collection
+        Dim inactive As New Microsoft.VisualBasic.Collection
         For Each pct As PlayerThumbnail In FlowLayoutPanel1.Controls
             If Not pct.IsAlive Then
-                active.Add(pct)
+                inactive.Add(pct)
             End If
         Next
-        For Each pct As PlayerThumbnail In active
+        For Each pct As PlayerThumbnail In inactive
             FlowLayoutPanel1.Controls.Remove(pct)
         Next
 
