@@ -24,8 +24,8 @@ Public Class PowerPointTests
     Public Sub AddEffectMakesTheMediaAppearAndPlayOnceOnEntry()
         Dim slide As New PowerPoint.Slide
         _watcher.AddEffect(slide, New PowerPoint.Shape)
-        Dim effe = slide.TimeLine.MainSequence(1)
-        With effe.EffectInformation.PlaySettings
+        Dim effect = slide.TimeLine.MainSequence(1)
+        With effect.EffectInformation.PlaySettings
             Assert.Equal(Office.MsoTriState.msoTrue, .PlayOnEntry)
             Assert.Equal(Office.MsoTriState.msoFalse, .LoopUntilStopped)
             Assert.Equal(Office.MsoTriState.msoTrue, .RewindMovie)

@@ -18,14 +18,14 @@ Public Class clsPowerPointSpecific
     Public Event SlideShowEnded()
     Public Event SlideShowNextSlide(ByVal Position As Integer)
 
-    Public Sub AddEffect(ByVal slide As PowerPoint.Slide, ByVal shnew As PowerPoint.Shape)
-        Dim effe As PowerPoint.Effect
+    Public Sub AddEffect(ByVal slide As PowerPoint.Slide, ByVal shape As PowerPoint.Shape)
+        Dim effect As PowerPoint.Effect
         With slide.TimeLine.MainSequence
-            effe = .AddEffect(shnew, PowerPoint.MsoAnimEffect.msoAnimEffectAppear, _
+            effect = .AddEffect(shape, PowerPoint.MsoAnimEffect.msoAnimEffectAppear, _
             PowerPoint.MsoAnimateByLevel.msoAnimateLevelNone, _
             PowerPoint.MsoAnimTriggerType.msoAnimTriggerOnPageClick)
             ' Media plays on entering the slide, plays once, and rewinds when done.
-            With effe.EffectInformation.PlaySettings
+            With effect.EffectInformation.PlaySettings
                 .LoopUntilStopped = Office.MsoTriState.msoFalse
                 .RewindMovie = Office.MsoTriState.msoTrue
                 .PlayOnEntry = Office.MsoTriState.msoTrue
