@@ -238,7 +238,7 @@ Public Class AssignmentTests
                 End Try
             Next
             ' The editor's bar tooltip names the days the same way.
-            Assert.EndsWith("on Saturday", Invoke(New AssignmentEditor, "SetToolTip", New Assignment With {.Saturdays = True}))
+            Assert.EndsWith("on Saturday", Invoke(New AssignmentEditor, "GetToolTip", New Assignment With {.Saturdays = True}))
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = culture
             _TelevisionChannels = channels

@@ -301,7 +301,7 @@ Public Class AssignmentEditor
                         row.Item("Display") = ass.Ticker
                 End Select
                 row.Item("Priority") = ass.Priority
-                row.Item("ToolTip") = SetToolTip(ass)
+                row.Item("ToolTip") = GetToolTip(ass)
 
                 Dim included As Boolean
                 Select Case ass.Type
@@ -362,7 +362,7 @@ Public Class AssignmentEditor
                                 row.Item("Display") = ass.Ticker
                         End Select
                         row.Item("Priority") = ass.Priority
-                        row.Item("ToolTip") = SetToolTip(ass)
+                        row.Item("ToolTip") = GetToolTip(ass)
 
                         Dim included As Boolean
 
@@ -851,7 +851,7 @@ Public Class AssignmentEditor
     ''' Builds the tooltip lines. They are the name, then the date range, then the time range unless
     ''' both times are zero, then the weekdays unless all seven are set.
     ''' </summary>
-    Private Function SetToolTip(ByVal ass As ValneRio.IPoint.Server.Assignment) As String
+    Private Function GetToolTip(ByVal ass As ValneRio.IPoint.Server.Assignment) As String
         Dim tooltip As String = ""
         'Make tiptool
 
